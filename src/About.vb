@@ -2,9 +2,9 @@ Public Class About
 
     Private Sub frmAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Label1.Text = gNameAndVersion
-        If gLanguage = Language.Greek Then
+        If gLanguage = LANGUAGE_TYPES.GREEK Then
             Me.Text = "Σχετικά EXAMINER"
-        ElseIf gLanguage = Language.Turkish Then
+        ElseIf gLanguage = LANGUAGE_TYPES.TURKISH Then
             Me.Text = "EXAMINER Hakkinda"
         Else
             Me.Text = "About EXAMINER"

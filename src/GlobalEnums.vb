@@ -1,3 +1,10 @@
+' The values gLanguage holds.
+Friend Enum LANGUAGE_TYPES
+    ENGLISH = 1
+    GREEK = 2
+    TURKISH = 3
+End Enum
+
 ''' <summary>
 ''' A Structure is a value type: assigning or passing it copies every field, so edits to a copy
 ''' never reach the stored original.

@@ -143,7 +143,7 @@ Partial Public Class MainWin
                 btnOptions.Text = "Secenekler"
 
                 MsgNoExmHw = "EXAMINER DONANIMI TESPIT EDILEMEDI."
-                MsgHwConn = MsgGrkHwConn
+                MsgHwConn = MsgTrkHwConn
                 MsgHwDiscon = "EXAMINER DONANIMI ILE BAGLANTI KESILDI."
                 MsgBtnStart = "Basla"
                 MsgBtnStop = "Dur"

@@ -32,6 +32,8 @@ Partial Public Class MainWin
     Dim mExaminerConnected As Boolean
     Dim mAppTitle As String
     Dim mAutoRead As Boolean
+    Dim mPortNo As Integer 'Last port tried by the scan
+    Dim mRxWasReadingDiscontinued As Integer 'Failed readings in a row
 
     Dim mMultiplyDivideVal As Integer 'Holds value for multiplying - dividing grid
     Dim mMultiplyDivide As Boolean 'current state of the [x]grid button) if it is true, the multiply/divide functioning is set to multiply, if False, set to divide
