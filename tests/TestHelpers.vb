@@ -1,0 +1,151 @@
+Imports System.IO
+Imports System.Reflection
+
+''' <summary>
+''' Starts the program behind its licence check, as Main does after it, and answers the modal
+''' dialogs that the program opens while a test drives it.
+''' </summary>
+Module TestHelpers
+
+    ' Main's palette: grey, nine bands of four, and orange.
+    Private ReadOnly Bands() As Integer = {&HFFC00000, &HFFFF8080, &HFFFFC0C0, &HFFFFFFC0, &HFFC0FFC0, &HFFC0FFFF, &HFFC0E0FF, &HFF8080FF, &HFF0000FF}
+
+    Friend Sub ClearSavedSettings()
+        Dim folder As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "Examiner")
+        If Directory.Exists(folder) Then Directory.Delete(folder, True)
+    End Sub
+
+    ' What Main does once the unlock code matches: settings, palette, then the main window.
+    Friend Function StartMainWindow() As MainWin
+        SavedSettings = New XmlSettings
+        gNameAndVersion = "EXAMINER V1.0"
+        gFileName = "ExaminerData.txt"
+        ComPort = New Rs232
+        gReplayCommand = REPLAY_CLOSED
+        For i As Integer = 0 To MAX_COLOR_IDX
+            Dim Col As Integer = 255 - i * 7
+            PlotClrArray(0, i) = &HFF000000 + Col * &H10000 + Col * &H100 + Col
+            PlotClrArray(1, i) = Bands(Math.Min(i \ 4, 8))
+            PlotClrArray(2, i) = &HFFC00000 + (Col * &H100)
+        Next
+        Dim w As New MainWin
+        w.FirstTime = True
+        w.Show()
+        ' Activating the window, as the window manager does, starts the fade-in.
+        Pump(100)
+        Raise(w, "OnActivated", EventArgs.Empty)
+        WaitFor(Function() w.Opacity >= 1 And Not w.tmrFadeIn.Enabled, 10000)
+        Return w
+    End Function
+
+    Friend Sub CloseMainWindow(ByVal w As MainWin)
+        If Not w.IsDisposed Then
+            w.Close()
+            w.Dispose()
+        End If
+        Pump(100)
+    End Sub
+
+    Friend Sub Pump(ByVal ms As Integer)
+        Dim start As Integer = Environment.TickCount
+        Do While Environment.TickCount - start < ms
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    Friend Sub WaitFor(ByVal condition As Func(Of Boolean), ByVal ms As Integer)
+        Dim start As Integer = Environment.TickCount
+        Do Until condition()
+            If Environment.TickCount - start > ms Then Assert.Fail("Timed out waiting.")
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+    End Sub
+
+    ''' <summary>
+    ''' Runs action; each modal dialog it opens is handed, in turn, to the next step, which
+    ''' returns True once it has dealt with it. Fails if a step was never reached.
+    ''' </summary>
+    Friend Sub WhileModal(ByVal action As Action, ByVal ParamArray steps() As Func(Of Form, Boolean))
+        Dim done As Integer = 0
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub()
+                               If done >= steps.Length Then Exit Sub
+                               For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                                   If f.Visible AndAlso steps(done)(f) Then
+                                       done += 1
+                                       Exit For
+                                   End If
+                               Next
+                           End Sub
+        t.Start()
+        Try
+            action()
+        Finally
+            t.Stop()
+            t.Dispose()
+        End Try
+        Assert.AreEqual(steps.Length, done, "dialogs answered")
+    End Sub
+
+    ' Reads an open message box into messages and presses its button (0 is the first).
+    Friend Function AnswerMessage(ByVal messages As List(Of String), Optional ByVal button As Integer = 0) As Func(Of Form, Boolean)
+        Return Function(f As Form)
+                   If f.GetType.Name <> "MessageBoxForm" Then Return False
+                   messages.Add(CStr(Field(f, "msgbox_text")))
+                   CType(Field(f, "buttons"), Button())(button).PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    ' Acts on an open dialog of type T.
+    Friend Function OnDialog(Of T As Form)(ByVal act As Action(Of T)) As Func(Of Form, Boolean)
+        Return Function(f As Form)
+                   If Not TypeOf f Is T Then Return False
+                   act(CType(f, T))
+                   Return True
+               End Function
+    End Function
+
+    ' Types a file name into an open file dialog and presses its Open or Save button.
+    Friend Function ChooseFile(ByVal dialog As FileDialog, ByVal fileName As String) As Func(Of Form, Boolean)
+        Return Function(f As Form)
+                   If Not f.GetType.Name = "DialogForm" Then Return False
+                   CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = fileName
+                   CType(Field(dialog, "openSaveButton"), Button).PerformClick()
+                   Return True
+               End Function
+    End Function
+
+    Friend Function Field(ByVal target As Object, ByVal name As String) As Object
+        Dim t As Type = target.GetType
+        Do
+            Dim fi As FieldInfo = t.GetField(name, BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public)
+            If fi IsNot Nothing Then Return fi.GetValue(target)
+            t = t.BaseType
+        Loop
+    End Function
+
+    ' Raises a protected event method of a control, as the mouse would.
+    Friend Sub Raise(ByVal target As Control, ByVal method As String, ByVal e As EventArgs)
+        target.GetType.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, New Object() {e})
+    End Sub
+
+    ' Clicks the centre of a grid cell.
+    Friend Sub ClickCell(ByVal w As MainWin, ByVal row As Integer, ByVal col As Integer, Optional ByVal twice As Boolean = False)
+        Dim x As Integer = 0, y As Integer = 0
+        For c As Integer = 0 To col - 1
+            x += w.Grid.ColWidth(c) \ 15
+        Next
+        For r As Integer = 0 To row - 1
+            y += w.Grid.RowHeight(r) \ 15
+        Next
+        x += w.Grid.ColWidth(col) \ 30
+        y += w.Grid.RowHeight(row) \ 30
+        Raise(w.Grid, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
+        Raise(w.Grid, "OnClick", EventArgs.Empty)
+        If twice Then Raise(w.Grid, "OnDoubleClick", EventArgs.Empty)
+    End Sub
+
+End Module
