@@ -60,9 +60,13 @@ Public Class Rs232
         End Get
     End Property
 
-    ' Callers also clear after a failure, when no port may be open.
+    ' Callers also clear after a failure, outside their Try blocks, when no port may be open
+    ' or the device may be gone; the next Read reports that.
     Public Sub ClearInputBuffer()
-        If mPort.IsOpen Then mPort.DiscardInBuffer()
+        Try
+            If mPort.IsOpen Then mPort.DiscardInBuffer()
+        Catch ex As IO.IOException
+        End Try
     End Sub
 
     ' The size of a port that is open can't change; it applies from the next Open.
