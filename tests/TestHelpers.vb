@@ -22,6 +22,7 @@ Module TestHelpers
         gFileName = "ExaminerData.txt"
         ComPort = New Rs232
         gReplayCommand = REPLAY_CLOSED
+        gShowSplash = SavedSettings.GetSetting("ShowSplash", True)
         For i As Integer = 0 To MAX_COLOR_IDX
             Dim Col As Integer = 255 - i * 7
             PlotClrArray(0, i) = &HFF000000 + Col * &H10000 + Col * &H100 + Col
@@ -65,16 +66,20 @@ Module TestHelpers
 
     ''' <summary>
     ''' Runs action; each modal dialog it opens is handed, in turn, to the next step, which
-    ''' returns True once it has dealt with it. Fails if a step was never reached.
+    ''' returns what to do with it, or Nothing when it is not the dialog the step waits for.
+    ''' A step is used up before it acts, so a dialog that its action opens goes to the next.
     ''' </summary>
-    Friend Sub WhileModal(ByVal action As Action, ByVal ParamArray steps() As Func(Of Form, Boolean))
+    Friend Sub WhileModal(ByVal action As Action, ByVal ParamArray steps() As Func(Of Form, Action))
         Dim done As Integer = 0
         Dim t As New Timer With {.Interval = 100}
         AddHandler t.Tick, Sub()
                                If done >= steps.Length Then Exit Sub
                                For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
-                                   If f.Visible AndAlso steps(done)(f) Then
+                                   Dim act As Action = If(f.Visible, steps(done)(f), Nothing)
+                                   If act IsNot Nothing Then
                                        done += 1
+                                       ' Acts after the tick, so the timer can answer a dialog that act opens.
+                                       f.BeginInvoke(act)
                                        Exit For
                                    End If
                                Next
@@ -90,32 +95,26 @@ Module TestHelpers
     End Sub
 
     ' Reads an open message box into messages and presses its button (0 is the first).
-    Friend Function AnswerMessage(ByVal messages As List(Of String), Optional ByVal button As Integer = 0) As Func(Of Form, Boolean)
-        Return Function(f As Form)
-                   If f.GetType.Name <> "MessageBoxForm" Then Return False
-                   messages.Add(CStr(Field(f, "msgbox_text")))
-                   CType(Field(f, "buttons"), Button())(button).PerformClick()
-                   Return True
-               End Function
+    Friend Function AnswerMessage(ByVal messages As List(Of String), Optional ByVal button As Integer = 0) As Func(Of Form, Action)
+        Return Function(f As Form) If(f.GetType.Name <> "MessageBoxForm", Nothing,
+                   Sub()
+                       messages.Add(CStr(Field(f, "msgbox_text")))
+                       CType(Field(f, "buttons"), Button())(button).PerformClick()
+                   End Sub)
     End Function
 
-    ' Acts on an open dialog of type T.
-    Friend Function OnDialog(Of T As Form)(ByVal act As Action(Of T)) As Func(Of Form, Boolean)
-        Return Function(f As Form)
-                   If Not TypeOf f Is T Then Return False
-                   act(CType(f, T))
-                   Return True
-               End Function
+    ' Acts on an open dialog of type T, once ready says it may.
+    Friend Function OnDialog(Of T As Form)(ByVal act As Action(Of T), Optional ByVal ready As Func(Of T, Boolean) = Nothing) As Func(Of Form, Action)
+        Return Function(f As Form) If(TypeOf f Is T AndAlso (ready Is Nothing OrElse ready(CType(f, T))), Sub() act(CType(f, T)), Nothing)
     End Function
 
     ' Types a file name into an open file dialog and presses its Open or Save button.
-    Friend Function ChooseFile(ByVal dialog As FileDialog, ByVal fileName As String) As Func(Of Form, Boolean)
-        Return Function(f As Form)
-                   If Not f.GetType.Name = "DialogForm" Then Return False
-                   CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = fileName
-                   CType(Field(dialog, "openSaveButton"), Button).PerformClick()
-                   Return True
-               End Function
+    Friend Function ChooseFile(ByVal dialog As FileDialog, ByVal fileName As String) As Func(Of Form, Action)
+        Return Function(f As Form) If(f.GetType.Name <> "DialogForm", Nothing,
+                   Sub()
+                       CType(Field(dialog, "fileNameComboBox"), ComboBox).Text = fileName
+                       CType(Field(dialog, "openSaveButton"), Button).PerformClick()
+                   End Sub)
     End Function
 
     Friend Function Field(ByVal target As Object, ByVal name As String) As Object
