@@ -118,6 +118,40 @@ Public Class GridTests
     End Sub
 
     <Test>
+    Public Sub CapturesFollowTheSerpentineSweepOfEachDirection()
+        CloseMainWindow(mWin)
+        Dim s As New XmlSettings
+        s.PutSetting("Rows", 2)
+        s.PutSetting("Cols", 3)
+        mWin = StartMainWindow()
+        ' Each direction's corner and first step, as SetSweepStartPointAndPattern names them.
+        Dim starts()() As Integer = {
+            New Integer() {0, 0, 0, 1}, New Integer() {0, 2, 1, 2}, New Integer() {1, 2, 1, 1}, New Integer() {1, 0, 0, 0},
+            New Integer() {1, 2, 0, 2}, New Integer() {0, 2, 0, 1}, New Integer() {0, 0, 1, 0}, New Integer() {1, 0, 1, 1}}
+        For dir As Integer = 0 To 7
+            If dir > 0 Then
+                WhileModal(Sub() mWin.mnuOptions.PerformClick(), OnDialog(Of Options)(Sub(o)
+                                                                                          Raise(o.picSweepDir, "OnClick", EventArgs.Empty)
+                                                                                          ' Vertical sweeps are columns: the grid stays 2 by 3.
+                                                                                          Dim vertical As Boolean = {1, 3, 4, 6}.Contains(o.SweepDir)
+                                                                                          o.nudSweeps.Value = If(vertical, 3, 2)
+                                                                                          o.nudPoints.Value = If(vertical, 2, 3)
+                                                                                          o.btnOK.PerformClick()
+                                                                                      End Sub))
+            End If
+            Dim visits As New List(Of Integer)
+            For i As Integer = 1 To 6
+                Dim row As Integer = mWin.Grid.Row, col As Integer = mWin.Grid.Col
+                If i <= 2 Then visits.AddRange({row, col})
+                ' The empty cell shows its place in the sweep.
+                Assert.AreEqual(i.ToString, mWin.Grid.Text, "direction " & dir)
+                mWin.btnTrigger.PerformClick()
+            Next
+            Assert.AreEqual(starts(dir), visits.ToArray, "direction " & dir)
+        Next
+    End Sub
+
+    <Test>
     Public Sub ClickingACellShowsItsSweepAndPoint()
         ClickCell(mWin, 1, 3)
         Assert.AreEqual("SWEEP 2, POINT 12", mWin.statusLocation.Text)
