@@ -1,7 +1,7 @@
 Imports System.Text.RegularExpressions
 
 <TestFixture, Apartment(Threading.ApartmentState.STA)>
-Public Class LicenceTests
+Public Class StartTests
 
     ' The PC ID as Main shows it: the processor ID in dash-separated pairs.
     Private Function PcId() As String
@@ -45,6 +45,20 @@ Public Class LicenceTests
         Next
         ec.Dispose()
         Assert.AreEqual({"A"c, Chr(0), "1"c}, typed)
+    End Sub
+
+    <Test>
+    Public Sub SplashFadesInAndOut()
+        Dim spl As New Splash
+        Dim opacities As New List(Of Double)
+        Dim t As New Timer With {.Interval = 100}
+        AddHandler t.Tick, Sub() opacities.Add(spl.Opacity)
+        t.Start()
+        WhileModal(Sub() spl.ShowDialog(), OnDialog(Of Splash)(Sub(s) Raise(s, "OnActivated", EventArgs.Empty)))
+        t.Stop()
+        spl.Dispose()
+        Assert.AreEqual(1.0, opacities.Max, 0.05)
+        Assert.AreEqual(0.0, opacities.Last, 0.05)
     End Sub
 
     <Test>
