@@ -31,12 +31,6 @@ Public Class GridTests
         WhileModal(Sub() mWin.mnuOpen.PerformClick(), ChooseFile(mWin.OpenGraph, fileName))
     End Sub
 
-    Private Function CellText(ByVal row As Integer, ByVal col As Integer) As String
-        mWin.Grid.Row = row
-        mWin.Grid.Col = col
-        Return mWin.Grid.Text
-    End Function
-
     Private Function CellBack(ByVal row As Integer, ByVal col As Integer) As Color
         mWin.Grid.Row = row
         mWin.Grid.Col = col
@@ -58,7 +52,7 @@ Public Class GridTests
     Public Sub EmptyCellsShowTheirPlaceInTheSweepOnBlack()
         Assert.AreEqual("NO EXAMINER HARDWARE DETECTED.", mWin.StatusBar.Panels(0).Text)
         Assert.AreEqual({10, 15}, {mWin.Grid.Rows, mWin.Grid.Cols})
-        Assert.AreEqual({"1", "15", "16", "30"}, {CellText(0, 0), CellText(0, 14), CellText(1, 14), CellText(1, 0)})
+        Assert.AreEqual({"1", "15", "16", "30"}, {CellText(mWin, 0, 0), CellText(mWin, 0, 14), CellText(mWin, 1, 14), CellText(mWin, 1, 0)})
         Assert.AreEqual(Color.Black, CellBack(1, 0))
     End Sub
 
@@ -68,11 +62,11 @@ Public Class GridTests
         Open(WriteV2("open.txt", {"10,-9999,30", "-9999,20,40"}))
         Assert.AreEqual("open.txt - EXAMINER V1.0", mWin.Text)
         ' Autoscaled from 10 to 40 into the 37 colours.
-        Assert.AreEqual({"0", "2", "25", "6", "12", "36"}, {CellText(0, 0), CellText(0, 1), CellText(0, 2), CellText(1, 0), CellText(1, 1), CellText(1, 2)})
+        Assert.AreEqual({"0", "2", "25", "6", "12", "36"}, {CellText(mWin, 0, 0), CellText(mWin, 0, 1), CellText(mWin, 0, 2), CellText(mWin, 1, 0), CellText(mWin, 1, 1), CellText(mWin, 1, 2)})
         Assert.AreEqual(Color.FromArgb(PlotClrArray(0, 25)), CellBack(0, 2))
         Assert.AreEqual(Color.Black, CellBack(0, 1))
         mWin.chkInverter.Checked = True
-        Assert.AreEqual({"36", "0"}, {CellText(0, 0), CellText(1, 2)})
+        Assert.AreEqual({"36", "0"}, {CellText(mWin, 0, 0), CellText(mWin, 1, 2)})
     End Sub
 
     <Test>
@@ -185,13 +179,13 @@ Public Class GridTests
         mWin.chkShowNumbers.Checked = True
         Assert.IsTrue(mWin.Slider1.Visible And mWin.btnMultiplyGrid.Visible)
         Assert.AreEqual({"10", "X", "1"}, {mWin.txtCorrection.Text, mWin.btnMultiplyGrid.Text, mWin.txtMultiply.Text})
-        Assert.AreEqual("30", CellText(0, 1))
+        Assert.AreEqual("30", CellText(mWin, 0, 1))
         mWin.Slider1.Value = 3
-        Assert.AreEqual("33", CellText(0, 1))
+        Assert.AreEqual("33", CellText(mWin, 0, 1))
         mWin.btnAddGrid.PerformClick()
         mWin.btnMultiplyGrid.PerformClick()
         mWin.Slider4.Value = 2
-        Assert.AreEqual("12", CellText(0, 1))
+        Assert.AreEqual("12", CellText(mWin, 0, 1))
     End Sub
 
     <Test>
@@ -211,7 +205,7 @@ Public Class GridTests
         mWin.mnuClearGrid.PerformClick()
         Assert.AreEqual({-9999, -9999}, {gData(0, 0), gData(1, 0)})
         Assert.AreEqual("ExaminerData.txt - EXAMINER V1.0", mWin.Text)
-        Assert.AreEqual("1", CellText(0, 0))
+        Assert.AreEqual("1", CellText(mWin, 0, 0))
     End Sub
 
     <Test>

@@ -43,14 +43,8 @@ Public Class OptionsTests
         Assert.AreEqual({7, 5}, {mWin.Grid.Rows, mWin.Grid.Cols})
         Assert.AreEqual("1", New XmlSettings().GetSetting("SweepDir", 0))
         ' Direction 1 starts at the upper right and runs down the column.
-        Assert.AreEqual({"1", "2"}, {mWin.Grid.Text, CellText(1, 4)})
+        Assert.AreEqual({"1", "2"}, {mWin.Grid.Text, CellText(mWin, 1, 4)})
     End Sub
-
-    Private Function CellText(ByVal row As Integer, ByVal col As Integer) As String
-        mWin.Grid.Row = row
-        mWin.Grid.Col = col
-        Return mWin.Grid.Text
-    End Function
 
     <Test>
     Public Sub CancelChangesNothing()

@@ -36,6 +36,16 @@ Public Class SerialTests
         WaitFor(Function() mWin.StatusBar.Panels(0).Text = "EXAMINER V1.00 CONNECTED ON PORT 5." And mWin.lblReading.Text <> "", 10000)
     End Sub
 
+    ' The first three different readings the Soil Data label shows.
+    Private Function ThreeReadings() As HashSet(Of String)
+        Dim readings As New HashSet(Of String)
+        WaitFor(Function()
+                    readings.Add(mWin.lblReading.Text.Trim)
+                    Return readings.Count = 3
+                End Function, 5000)
+        Return readings
+    End Function
+
     <TearDown>
     Public Sub TearDown()
         If mWin IsNot Nothing Then CloseMainWindow(mWin)
@@ -46,24 +56,24 @@ Public Class SerialTests
     <Test>
     Public Sub ScanConnectsAndShowsLiveReadings()
         Connect()
-        Dim readings As New HashSet(Of String)
-        WaitFor(Function()
-                    readings.Add(mWin.lblReading.Text.Trim)
-                    Return readings.Count = 3
-                End Function, 5000)
-        Assert.That(readings, [Is].EquivalentTo({"120", "-40", "300"}))
+        Assert.That(ThreeReadings(), [Is].EquivalentTo({"120", "-40", "300"}))
         Assert.AreEqual(Color.FromArgb(PlotClrArray(0, CInt(mWin.lblReadingScaled.Text))), mWin.lblReadingScaled.BackColor)
+    End Sub
+
+    <Test>
+    Public Sub TheConnectedTextFollowsTheLanguage()
+        Connect()
+        mWin.mnuTurkish.PerformClick()
+        Assert.AreEqual("EXAMINER V1.00 PORT 5 DAN BAGLANDI.", mWin.StatusBar.Panels(0).Text)
+        mWin.mnuGreek.PerformClick()
+        Assert.AreEqual("EXAMINER V1.00 ΣΥΝΔΕΘΗΚΕ ΣΤΗΝ ΘΥΡΑ 5.", mWin.StatusBar.Panels(0).Text)
+        mWin.mnuEnglish.PerformClick()
     End Sub
 
     <Test>
     Public Sub AbsoluteShowsReadingsWithoutSign()
         Connect("Abs", True)
-        Dim readings As New HashSet(Of String)
-        WaitFor(Function()
-                    readings.Add(mWin.lblReading.Text.Trim)
-                    Return readings.Count = 3
-                End Function, 5000)
-        Assert.That(readings, [Is].EquivalentTo({"120", "40", "300"}))
+        Assert.That(ThreeReadings(), [Is].EquivalentTo({"120", "40", "300"}))
     End Sub
 
     <Test>

@@ -131,6 +131,13 @@ Module TestHelpers
         target.GetType.GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, New Object() {e})
     End Sub
 
+    ' Makes the cell current and reads its text.
+    Friend Function CellText(ByVal w As MainWin, ByVal row As Integer, ByVal col As Integer) As String
+        w.Grid.Row = row
+        w.Grid.Col = col
+        Return w.Grid.Text
+    End Function
+
     ' Clicks the centre of a grid cell.
     Friend Sub ClickCell(ByVal w As MainWin, ByVal row As Integer, ByVal col As Integer, Optional ByVal twice As Boolean = False)
         Dim x As Integer = 0, y As Integer = 0
