@@ -6,7 +6,8 @@ cd "$(dirname "$0")"
 dotnet build Examiner.Tests.vbproj -nologo -v q
 cd bin/Debug/net48
 export XDG_CONFIG_HOME="$(mktemp -d)"
-runner=$(ls -d ~/.nuget/packages/nunit.consolerunner/3.16.3/tools)/nunit3-console.exe
+packages=$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')
+runner=${packages%/}/nunit.consolerunner/3.16.3/tools/nunit3-console.exe
 set +e
 xvfb-run -a -s "-screen 0 1280x1024x24" bash -c \
   "LD_PRELOAD=\$PWD/libmodemlines.so mono '$runner' Examiner.Tests.dll --noresult --workers=1 $*" | tee /tmp/examiner-tests.log
