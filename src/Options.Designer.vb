@@ -202,23 +202,23 @@ Partial Class Options
         '
         Me.rbManual.Location = New System.Drawing.Point(8, 184)
         Me.rbManual.Name = "rbManual"
-        Me.rbManual.Size = New System.Drawing.Size(88, 20)
+        Me.rbManual.Size = New System.Drawing.Size(80, 20)
         Me.rbManual.TabIndex = 8
         Me.rbManual.Text = "Manual"
         '
         'rbAuto
         '
-        Me.rbAuto.Location = New System.Drawing.Point(100, 184)
+        Me.rbAuto.Location = New System.Drawing.Point(92, 184)
         Me.rbAuto.Name = "rbAuto"
-        Me.rbAuto.Size = New System.Drawing.Size(88, 20)
+        Me.rbAuto.Size = New System.Drawing.Size(72, 20)
         Me.rbAuto.TabIndex = 9
         Me.rbAuto.Text = "Auto"
         '
         'rb22ProbesAuto
         '
-        Me.rb22ProbesAuto.Location = New System.Drawing.Point(192, 184)
+        Me.rb22ProbesAuto.Location = New System.Drawing.Point(168, 184)
         Me.rb22ProbesAuto.Name = "rb22ProbesAuto"
-        Me.rb22ProbesAuto.Size = New System.Drawing.Size(104, 20)
+        Me.rb22ProbesAuto.Size = New System.Drawing.Size(128, 20)
         Me.rb22ProbesAuto.TabIndex = 10
         Me.rb22ProbesAuto.Text = "22 Probes Auto"
         '

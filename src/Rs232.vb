@@ -26,6 +26,7 @@ Public Class Rs232
         mPort.PortName = "COM" & Port.ToString
         mPort.BaudRate = BaudRate
         mPort.DataBits = DataBits
+        ' Each enum holds only the setting the callers use: no parity, one stop bit.
         mPort.Parity = IO.Ports.Parity.None
         mPort.StopBits = StopBits.One
         mPort.ReadBufferSize = BufferSize
