@@ -243,6 +243,13 @@ Public Class GridTests
         Assert.AreEqual({1, 1, 1, 3}, range)
         Assert.AreEqual({5, 0, 9}, values)
         Assert.AreEqual("True", New XmlSettings().GetSetting("SurfacePolyBorder", False))
+        ' A selection of more than one row and column narrows the search to it.
+        ClickCell(mWin, 0, 2, toRow:=2, toCol:=3)
+        WhileModal(Sub() mWin.btn3D.PerformClick(), OnDialog(Of Three3D)(Sub(t)
+                                                                              range = {t.minrow, t.maxrow, t.mincol, t.maxcol}
+                                                                              t.Close()
+                                                                          End Sub))
+        Assert.AreEqual({1, 1, 3, 3}, range)
     End Sub
 
     <Test>

@@ -138,18 +138,22 @@ Module TestHelpers
         Return w.Grid.Text
     End Function
 
-    ' Clicks the centre of a grid cell.
-    Friend Sub ClickCell(ByVal w As MainWin, ByVal row As Integer, ByVal col As Integer, Optional ByVal twice As Boolean = False)
-        Dim x As Integer = 0, y As Integer = 0
+    ' The mouse over the centre of a grid cell, with the left button down.
+    Private Function AtCell(ByVal w As MainWin, ByVal row As Integer, ByVal col As Integer) As MouseEventArgs
+        Dim x As Integer = w.Grid.ColWidth(col) \ 30, y As Integer = w.Grid.RowHeight(row) \ 30
         For c As Integer = 0 To col - 1
             x += w.Grid.ColWidth(c) \ 15
         Next
         For r As Integer = 0 To row - 1
             y += w.Grid.RowHeight(r) \ 15
         Next
-        x += w.Grid.ColWidth(col) \ 30
-        y += w.Grid.RowHeight(row) \ 30
-        Raise(w.Grid, "OnMouseDown", New MouseEventArgs(MouseButtons.Left, 1, x, y, 0))
+        Return New MouseEventArgs(MouseButtons.Left, 1, x, y, 0)
+    End Function
+
+    ' Clicks a grid cell, or drags from it to another to select the range between them.
+    Friend Sub ClickCell(ByVal w As MainWin, ByVal row As Integer, ByVal col As Integer, Optional ByVal twice As Boolean = False, Optional ByVal toRow As Integer = -1, Optional ByVal toCol As Integer = -1)
+        Raise(w.Grid, "OnMouseDown", AtCell(w, row, col))
+        If toRow >= 0 Then Raise(w.Grid, "OnMouseMove", AtCell(w, toRow, toCol))
         Raise(w.Grid, "OnClick", EventArgs.Empty)
         If twice Then Raise(w.Grid, "OnDoubleClick", EventArgs.Empty)
     End Sub

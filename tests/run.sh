@@ -9,8 +9,8 @@ export XDG_CONFIG_HOME="$(mktemp -d)"
 packages=$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')
 runner=${packages%/}/nunit.consolerunner/3.16.3/tools/nunit3-console.exe
 set +e
-xvfb-run -a -s "-screen 0 1280x1024x24" bash -c \
-  "LD_PRELOAD=\$PWD/libmodemlines.so mono '$runner' Examiner.Tests.dll --noresult --workers=1 $*" | tee /tmp/examiner-tests.log
+xvfb-run -a -s "-screen 0 1280x1024x24" \
+  env LD_PRELOAD="$PWD/libmodemlines.so" mono "$runner" Examiner.Tests.dll --noresult --workers=1 "$@" | tee /tmp/examiner-tests.log
 status=${PIPESTATUS[0]}
 set -e
 counts=$(grep -m1 '^  Test Count:' /tmp/examiner-tests.log || true)
