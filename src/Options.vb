@@ -66,7 +66,7 @@ Public Class Options
         Else
             rbProbes.Checked = True
         End If
-        nudSpacing.Value = Math.Max(1, Math.Min(3, TxRxSpacing))
+        nudSpacing.Value = Math.Max(nudSpacing.Minimum, Math.Min(nudSpacing.Maximum, TxRxSpacing))
     End Sub
 
     ' The serpentine directions 0, 2, 5 and 7 and the raster directions 0 and 2 sweep along rows.
