@@ -36,8 +36,7 @@ Public Class EnterCode
         'Only allow chars that are valid hex characters 
         If (((e.KeyChar >= "A") And (e.KeyChar <= "F")) Or _
             ((e.KeyChar >= "0") And (e.KeyChar <= "9")) Or _
-            (Asc(e.KeyChar) = Keys.Back) Or _
-            (Asc(e.KeyChar) = Keys.Delete)) Then
+            (Asc(e.KeyChar) = Keys.Back)) Then
             'do nothing
         Else
             e.KeyChar = Chr(0)

@@ -153,7 +153,7 @@ Partial Public Class MainWin
             FileClose(1)
         End Try
 
-        gFileName = System.IO.Path.GetFileName(SaveGraph.FileName)
+        gFileName = System.IO.Path.GetFileName(FileName)
         Me.Text = gFileName & " - " & gNameAndVersion
 
     End Sub
@@ -225,7 +225,8 @@ Partial Public Class MainWin
             End If
         End If
 
-        SaveToFile(FileName)
+        ' gFileName is a bare name; its folder is the one the last Open or Save As recorded.
+        SaveToFile(System.IO.Path.Combine(SaveGraph.InitialDirectory, FileName))
 
 
     End Sub
@@ -652,7 +653,7 @@ Partial Public Class MainWin
         Dim Msg As String
         Dim cor As Integer
 
-        Msg = "Invalid correction value." & vbCrLf
+        Msg = msgInvalidCorrection & vbCrLf
         Msg = Msg & msgEnterIntVal
         Try
             ' CInt rounds a fraction to the nearest even whole number, so "2.5" becomes 2. It

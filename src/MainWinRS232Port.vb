@@ -757,6 +757,11 @@ Partial Public Class MainWin
                 If ((col > 0 And col <= 50) And (mBackupRows > 0 And mBackupRows <= 50)) Then
                     mCols = col
                     mRows = mBackupRows
+                    ' A version 2 file's own sweep direction and collection mode plan the grid.
+                    If fileReadType = 2 Then
+                        mSweepDir = mainBarOpts.SweepDir
+                        mCollectionMode = mainBarOpts.CollectionMode
+                    End If
                     Call SetupGrid()
 
                     'Read the data.
@@ -766,10 +771,8 @@ Partial Public Class MainWin
                         ' but they are not written to SavedSettings here.
                         temp = msgReadingFileProps
                         '9/8/03
-                        mSweepDir = mainBarOpts.SweepDir
                         ' This follows the same order as the options dialog: SetCollectionMode
                         ' first, then 5V and the pulse flag for collection mode 4.
-                        mCollectionMode = mainBarOpts.CollectionMode
                         Call SetCollectionMode(mCollectionMode)
                         If mCollectionMode = 4 Then
                             Call TurnOn5V()

@@ -112,6 +112,28 @@ Public Class GridTests
     End Sub
 
     <Test>
+    Public Sub SaveAfterOpenWritesTheOpenedFileInItsOwnFolder()
+        Dim messages As New List(Of String)
+        Directory.CreateDirectory("data")
+        File.Delete("survey.txt")
+        Dim survey As String = WriteV2(Path.Combine("data", "survey.txt"), {"7,8"})
+        Open(survey)
+        File.WriteAllText(survey, "")
+        WhileModal(Sub() mWin.mnuSave.PerformClick(), AnswerMessage(messages))
+        Assert.AreEqual({"Save changes to survey.txt?"}, messages)
+        Assert.AreEqual("survey.txt - EXAMINER V1.0", mWin.Text)
+        Assert.AreEqual("7,8", File.ReadAllLines(survey).Last)
+        Assert.IsFalse(File.Exists("survey.txt"))
+    End Sub
+
+    <Test>
+    Public Sub AnOpenedFilePlansTheSweepInItsOwnDirection()
+        Open(WriteV2("dir5.txt", {"-9999,-9999,-9999", "-9999,-9999,-9999"}, "SweepDir=5"))
+        Assert.AreEqual({0, 2}, {mWin.Grid.Row, mWin.Grid.Col})
+        Assert.AreEqual({"1", "2", "3", "4"}, {CellText(mWin, 0, 2), CellText(mWin, 0, 1), CellText(mWin, 0, 0), CellText(mWin, 1, 0)})
+    End Sub
+
+    <Test>
     Public Sub CapturesFollowTheSerpentineSweepOfEachDirection()
         CloseMainWindow(mWin)
         Dim s As New XmlSettings
@@ -197,6 +219,11 @@ Public Class GridTests
         WhileModal(Sub() Raise(mWin.txtCorrection, "OnValidating", New ComponentModel.CancelEventArgs), AnswerMessage(messages))
         Assert.AreEqual({"Invalid correction value." & vbCrLf & "Please enter an integer value."}, messages)
         Assert.AreEqual("0", mWin.txtCorrection.Text)
+        mWin.mnuGreek.PerformClick()
+        mWin.txtCorrection.Text = "abc"
+        WhileModal(Sub() Raise(mWin.txtCorrection, "OnValidating", New ComponentModel.CancelEventArgs), AnswerMessage(messages))
+        StringAssert.StartsWith("Άκυρη τιμή Τόνου." & vbCrLf, messages(1))
+        mWin.mnuEnglish.PerformClick()
     End Sub
 
     <Test>

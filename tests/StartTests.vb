@@ -38,13 +38,13 @@ Public Class StartTests
     Public Sub EnterCodeTakesOnlyHexDigitsInUpperCase()
         Dim ec As New EnterCode
         Dim typed As New List(Of Char)
-        For Each c As Char In "aG1"
+        For Each c As Char In "aG.1"
             Dim e As New KeyPressEventArgs(c)
             Raise(ec.txt1, "OnKeyPress", e)
             typed.Add(e.KeyChar)
         Next
         ec.Dispose()
-        Assert.AreEqual({"A"c, Chr(0), "1"c}, typed)
+        Assert.AreEqual({"A"c, Chr(0), Chr(0), "1"c}, typed)
     End Sub
 
     <Test>
