@@ -249,7 +249,7 @@ Module [Global]
         Cursor.Current = Cursors.Default
 
         gReplayCommand = REPLAY_CLOSED
-        sck.ShowDialog()
+        Application.Run(sck)
 
         If gLanguage = LANGUAGE_GREEK Then
             PlaySound("grkExaminerBye.wav", 0, SND_FILENAME)
