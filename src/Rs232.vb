@@ -32,6 +32,8 @@ Public Class Rs232
         mPort.ReadBufferSize = BufferSize
         mPort.ReadTimeout = READ_TIMEOUT_MS
         mPort.Open()
+        ' A Windows port starts empty; a pseudo-terminal keeps what was left unread at a close.
+        mPort.DiscardInBuffer()
     End Sub
 
     Public Sub Close()

@@ -321,18 +321,21 @@ Namespace Gigasoft.ProEssentials
             Dim rows() As Single = VsetData(mRowProperty)
             Dim values() As Single = VsetData(mValueProperty)
             Dim i As Integer
-            Dim maxCol, maxRow, minValue, maxValue As Single
+            Dim minCol, maxCol, minRow, maxRow, minValue, maxValue As Single
+            minCol = Single.MaxValue : maxCol = Single.MinValue : minRow = Single.MaxValue : maxRow = Single.MinValue
             minValue = Single.MaxValue : maxValue = Single.MinValue
             For i = 0 To values.Length - 1
-                maxCol = Math.Max(maxCol, cols(i)) : maxRow = Math.Max(maxRow, rows(i))
+                minCol = Math.Min(minCol, cols(i)) : maxCol = Math.Max(maxCol, cols(i))
+                minRow = Math.Min(minRow, rows(i)) : maxRow = Math.Max(maxRow, rows(i))
                 minValue = Math.Min(minValue, values(i)) : maxValue = Math.Max(maxValue, values(i))
             Next
-            Dim w As Single = Width / (maxCol + 1)
-            Dim h As Single = Height / (maxRow + 1)
+            ' The points fill the chart over the range they span, the row axis growing upwards.
+            Dim w As Single = Width / (maxCol - minCol + 1)
+            Dim h As Single = Height / (maxRow - minRow + 1)
             For i = 0 To values.Length - 1
                 Dim index As Integer = If(maxValue > minValue, CInt(69 * (values(i) - minValue) / (maxValue - minValue)), 0)
                 Using b As New SolidBrush(If(PeColor.SubsetColors(index).IsEmpty, Color.Gray, PeColor.SubsetColors(index)))
-                    e.Graphics.FillRectangle(b, cols(i) * w, rows(i) * h, w, h)
+                    e.Graphics.FillRectangle(b, (cols(i) - minCol) * w, (maxRow - rows(i)) * h, w, h)
                 End Using
             Next
         End Sub

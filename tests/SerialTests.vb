@@ -61,6 +61,17 @@ Public Class SerialTests
     End Sub
 
     <Test>
+    Public Sub TheScanConnectsOverAnAnswerLeftUnread()
+        Connect()
+        mWin.tmrReading.Enabled = False
+        ComPort.Write("R" & vbCr)
+        Pump(200)
+        CloseMainWindow(mWin)
+        mWin = StartMainWindow()
+        WaitFor(Function() mWin.StatusBar.Panels(0).Text = "EXAMINER V1.00 CONNECTED ON PORT 5.", 10000)
+    End Sub
+
+    <Test>
     Public Sub TheConnectedTextFollowsTheLanguage()
         Connect()
         mWin.mnuTurkish.PerformClick()
