@@ -98,6 +98,8 @@ Module [Global]
             Dim MsgStr As String
             If gLanguage = LANGUAGE_ENGLISH Then
                 MsgStr = "EXAMINER is already running!"
+            ElseIf gLanguage = LANGUAGE_TURKISH Then
+                MsgStr = trkAlreadyRunning
             Else
                 MsgStr = "Το EXAMINER ίδη λειτουργεί!"
             End If

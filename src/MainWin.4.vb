@@ -36,7 +36,7 @@ Partial Public Class MainWin
             FileOpen(1, FileName, OpenMode.Output, OpenAccess.Default, OpenShare.Default, -1)
 
             ' Get Header
-            strData = "Examiner Data File V2 " & Date.Now.ToString("ddMMyyyy hh:mm:ss")
+            strData = "Examiner Data File V2 " & Date.Now.ToString("ddMMyyyy HH:mm:ss")
             PrintLine(1, strData)
 
             ' Get Mode
@@ -147,6 +147,8 @@ Partial Public Class MainWin
             Cursor.Current = Cursors.Default
             msg = msgErrorSaving & " " & System.IO.Path.GetFileName(FileName) & "."
             MsgBox(msg, MsgBoxStyle.Exclamation, mAppTitle)
+            ' Nothing was saved, so the name and title stay as they were.
+            Exit Sub
         Finally
             ' Close
             Cursor.Current = Cursors.Default
@@ -174,7 +176,7 @@ Partial Public Class MainWin
 
         'show file save dialog
         If SaveGraph.InitialDirectory = "" Then
-            SaveGraph.InitialDirectory = Application.ExecutablePath
+            SaveGraph.InitialDirectory = Application.StartupPath
         End If
         SaveGraph.Title = "Save As..."
         SaveGraph.Filter = "Text files (*.txt)|*.txt"
@@ -183,7 +185,7 @@ Partial Public Class MainWin
         ' A grid that has never been saved, or an empty name, gets a time-stamped suggestion
         ' instead of the default name.
         If FileName = mDefaultFileName Or FileName = "" Then
-            SaveGraph.FileName = "ExaminerData_" & Date.Now.ToString("ddMMyyyy_hh-mm-ss")
+            SaveGraph.FileName = "ExaminerData_" & Date.Now.ToString("ddMMyyyy_HH-mm-ss")
         Else
             SaveGraph.FileName = FileName
         End If
@@ -482,6 +484,7 @@ Partial Public Class MainWin
             End If
         End If
 
+        cp.Dispose()
         cp = Nothing
 
         If ReadingWasRunning Then
@@ -602,6 +605,7 @@ Partial Public Class MainWin
 
         If AllZeros Then
             MsgBox(MsgNoData, MsgBoxStyle.Exclamation, mAppTitle)
+            contourForm.Dispose()
         Else
             contourForm.AutoRange = True
             contourForm.mincol = MinCol
@@ -638,6 +642,7 @@ Partial Public Class MainWin
             contourForm.RefreshPlot()
             contourForm.Text = gFileName & " - Examiner 3D Plot"
             contourForm.ShowDialog()
+            contourForm.Dispose()
             contourForm = Nothing
         End If
 

@@ -291,9 +291,10 @@ Partial Public Class MainWin
 
             ' A port that answered with anything else is closed, so the next tick can try
             ' another port. Any exception, such as a port that is missing or in use, is
-            ' swallowed and the function returns False.
+            ' swallowed, the port closed, and the function returns False.
             ComPort.Close()
         Catch ex As Exception
+            ComPort.Close()
         End Try
 
         If CheckForExaminer = True Then
@@ -847,9 +848,9 @@ Partial Public Class MainWin
                             End If
                             dataArrayVal = 0
                             dataArrayVal = CType(dataStr, Integer)
-                            ' On the last field there is no comma, so colonPosition is -1 and
-                            ' this removes nothing.
-                            inputStr = inputStr.Remove(0, colonPosition + 1)
+                            ' The last field has no comma, so all that is left goes, and a row
+                            ' with too few fields fails on the next, empty one.
+                            inputStr = inputStr.Remove(0, If(colonPosition = -1, inputStr.Length, colonPosition + 1))
                             gData(col, row) = dataArrayVal
                             gUnscaledData(col, row) = dataArrayVal
                             gDataAsColors(col, row) = ConverDataToColor(dataArrayVal)

@@ -60,6 +60,7 @@ Public Class Splash
             If Opacity <= 0 Then
                 State = 4
                 Visible = False
+                tmrOpacity.Enabled = False
             End If
         End If
 

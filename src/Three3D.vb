@@ -245,7 +245,7 @@ Public Class Three3D
         Pe3do1.PeLegend.Location = Gigasoft.ProEssentials.Enums.LegendLocation.Left
         Pe3do1.PeLegend.ContourStyle = True
 
-        If optSurfacePolyBorders.Checked = True Then
+        If optSurfacePolyBorders.Checked = False Then
             Pe3do1.PePlot.Option.SurfacePolygonBorders = False
         Else
             Pe3do1.PePlot.Option.SurfacePolygonBorders = True

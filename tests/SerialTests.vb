@@ -9,9 +9,10 @@ Public Class SerialTests
     Private mDevice As Process
     Private mWin As MainWin
 
-    Private Sub StartDevice()
+    ' The instrument stand-in, or another program behind COM5.
+    Private Sub StartDevice(Optional ByVal program As String = "mono ExaminerDevice.exe readings.txt")
         File.WriteAllLines("readings.txt", {"120", "-40", "300"})
-        Dim psi As New ProcessStartInfo("socat", "PTY,link=COM5,raw,echo=0 EXEC:""mono ExaminerDevice.exe readings.txt""")
+        Dim psi As New ProcessStartInfo("socat", "PTY,link=COM5,raw,echo=0 EXEC:""" & program & """")
         psi.UseShellExecute = False
         psi.WorkingDirectory = Environment.CurrentDirectory
         mDevice = Process.Start(psi)
@@ -69,6 +70,17 @@ Public Class SerialTests
         CloseMainWindow(mWin)
         mWin = StartMainWindow()
         WaitFor(Function() mWin.StatusBar.Panels(0).Text = "EXAMINER V1.00 CONNECTED ON PORT 5.", 10000)
+    End Sub
+
+    <Test>
+    Public Sub AProbeThatGetsNoAnswerClosesThePort()
+        ' cat only echoes the "?" back, so the probe's read times out.
+        StartDevice("cat")
+        mWin = StartMainWindow()
+        mWin.tmrCheckForExaminer.Enabled = False
+        Dim found As Object = GetType(MainWin).GetMethod("CheckForExaminer", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(mWin, New Object() {5})
+        Assert.IsFalse(CBool(found))
+        Assert.IsFalse(CType(Field(ComPort, "mPort"), IO.Ports.SerialPort).IsOpen)
     End Sub
 
     <Test>
