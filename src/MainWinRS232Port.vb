@@ -504,7 +504,7 @@ Partial Public Class MainWin
 
         'File Open Dialog Box
         If OpenGraph.InitialDirectory = "" Then
-            OpenGraph.InitialDirectory = Application.ExecutablePath
+            OpenGraph.InitialDirectory = Application.StartupPath
         End If
         OpenGraph.Filter = "Text files (*.txt)|*.txt"
         OpenGraph.FileName = ""
