@@ -54,7 +54,7 @@ Public Class CellProps
         End If
 
         ' In hardware mode 1 the depth range label is hidden, though its text is still set below.
-        If HardwareMode = 1 Then lblMeters.Visible = False
+        If HardwareMode = HW_MODE1_MAGNET Then lblMeters.Visible = False
         If TargetDepth = -9999 Then
             lblTargetDepth.Text = ""
         Else

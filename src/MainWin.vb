@@ -186,9 +186,9 @@ Partial Public Class MainWin
         ' Reads mMode and mCollectionMode, so both must be loaded first. Mode 1 wins over
         ' collection mode 4. The string is copied now, so reassigning wavExaminerStep,
         ' wavExaminerNext or wavExaminerMove later does not change wavExaminerCapture.
-        If mMode = 1 Then
+        If mMode = HW_MODE1_MAGNET Then
             wavExaminerCapture = wavExaminerStep
-        ElseIf mCollectionMode = 4 Then
+        ElseIf mCollectionMode = COLLECT_MODE_22PRBAUTO Then
             wavExaminerCapture = wavExaminerNext
         Else
             wavExaminerCapture = wavExaminerMove
@@ -199,7 +199,7 @@ Partial Public Class MainWin
         ' Collection mode 4 uses the four-image arrow list, indices 0 to 3. Every other mode
         ' uses the eight-image list, indices 0 to 7. A saved direction outside that range
         ' shows arrow 0 instead of failing on the image index.
-        If mCollectionMode = 4 Then
+        If mCollectionMode = COLLECT_MODE_22PRBAUTO Then
             If mSweepDir >= 0 And mSweepDir <= 3 Then
                 picDirArrow.Image = imglstDirArrows2.Images(mSweepDir)
             Else
@@ -250,7 +250,7 @@ Partial Public Class MainWin
         ' The depth range depends on TxRxSpacing, so the spacing must be read first. In mode 0
         ' a spacing of 1 gives 0.5 to 3, and a spacing of 3 gives 0.612 to 9. Any other mode
         ' uses a fixed 0.3 to 3.0.
-        If mMode = 0 Then
+        If mMode = HW_MODE0_PROBES Then
             mMinDepthOfPenetration = 0.5 + 0.056 * (mTxRxSpacing - 1)
             mMaxDepthOfPenetration = 3 + 3 * (mTxRxSpacing - 1)
         Else

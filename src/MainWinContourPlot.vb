@@ -69,7 +69,7 @@ Partial Public Class MainWin
                     ' The inverter flips the band index before scaling, so band n is drawn as band
                     ' 36 - n.
                     If chkInverter.Checked Then
-                        n = 36 - n
+                        n = MAX_COLOR_IDX - n
                     End If
                     ' -9999 is exact in Single, so this test matches the NullDataValue stored
                     ' above. Null cells keep their marker and are left for the loop below.
@@ -301,7 +301,7 @@ Partial Public Class MainWin
                     Q = j * mCols + i
                     n = gDataAsColors(i, j)
                     If chkInverter.Checked Then
-                        n = 36 - n
+                        n = MAX_COLOR_IDX - n
                     End If
                     If mpMyYData(Q) <> CSng(Pesgo1.PeData.NullDataValue) Then
                         n *= tnewdataRange
@@ -456,16 +456,16 @@ Partial Public Class MainWin
         Dim DataRange As Integer = mDataRange : If DataRange <= 0 Then Exit Sub
         ' For any positive range exactly one branch runs. A range of 36 or less multiplies, and
         ' anything larger divides.
-        If (36 / DataRange >= 1) Then
+        If (MAX_COLOR_IDX / DataRange >= 1) Then
             ' Assigning to an Integer rounds, so the product is checked. A range of 10 gives 3.6,
             ' rounded to 4, and 40 > 36 drops it to 3.
-            ScaleVal = 36 / DataRange
-            If ScaleVal * DataRange > 36 Then ScaleVal -= 1
+            ScaleVal = MAX_COLOR_IDX / DataRange
+            If ScaleVal * DataRange > MAX_COLOR_IDX Then ScaleVal -= 1
             mMultiplyDivide = True
             mMultiplyDivideVal = ScaleVal
-        ElseIf (DataRange / 36 > 1) Then
+        ElseIf (DataRange / MAX_COLOR_IDX > 1) Then
             ' e.g. a range of 100 gives 2.78, rounded to 3, about 33 bands.
-            ScaleVal = DataRange / 36
+            ScaleVal = DataRange / MAX_COLOR_IDX
             mMultiplyDivide = False
             mMultiplyDivideVal = ScaleVal
         End If
@@ -521,7 +521,7 @@ Partial Public Class MainWin
             ' Collection mode 4 restores its own start label and also drops the 5 V supply. Other
             ' modes only relabel.
             Select Case mCollectionMode
-                Case 4
+                Case COLLECT_MODE_22PRBAUTO
                     btnTrigger.Text = MsgBtnStartx10
                     TurnOff5V()
                 Case Else

@@ -65,14 +65,14 @@ Partial Public Class MainWin
 				' Each step moves one cell and wraps to the start of the next row or column rather
 				' than reversing. mLastCellCaptured is set after ten steps or at the end of a
 				' line.
-				Case 4
+				Case COLLECT_MODE_22PRBAUTO
 
 					mLastCellCaptured = False
 
 					Select Case mSweepDir
 						' 0 runs left to right along rows, 2 right to left, 1 down columns and 3
 						' up columns.
-						Case 0
+						Case _22PRBAUTO_SWEEPDIR_RIGHT
 
 							mAutoCount += 1
 							mCurrentCol += 1
@@ -98,7 +98,7 @@ Partial Public Class MainWin
 								PlayWav(wavExaminerCapture)
 							End If
 
-						Case 2
+						Case _22PRBAUTO_SWEEPDIR_LEFT
 
 							mAutoCount += 1
 							mCurrentCol -= 1
@@ -120,7 +120,7 @@ Partial Public Class MainWin
 								PlayWav(wavExaminerCapture)
 							End If
 
-						Case 1
+						Case _22PRBAUTO_SWEEPDIR_DOWN
 
 							mAutoCount += 1
 							mCurrentRow += 1
@@ -142,7 +142,7 @@ Partial Public Class MainWin
 								PlayWav(wavExaminerCapture)
 							End If
 
-						Case 3
+						Case _22PRBAUTO_SWEEPDIR_UP
 
 							mAutoCount += 1
 							mCurrentRow -= 1
@@ -205,7 +205,7 @@ Partial Public Class MainWin
 					Select Case mSweepDir
 						' Rows go top to bottom, with row 0 running left to right. At a row end
 						' the step moves down in the same column, so the turn cell is read next.
-						Case 0
+						Case SWEEP_LFT_RT_TP_BTM
 
 							If isEvenRow Then
 								If mCurrentCol > 0 Then
@@ -233,7 +233,7 @@ Partial Public Class MainWin
 							End If
 
 						' Columns go right to left, and the rightmost always runs top to bottom.
-						Case 1
+						Case SWEEP_TP_BTM_RT_LFT
 
 							If evenCols Then
 								If isEvenCol Then
@@ -279,7 +279,7 @@ Partial Public Class MainWin
 							End If
 
 						' Rows go bottom to top, and the bottom row always runs right to left.
-						Case 2
+						Case SWEEP_RT_LFT_BTM_TP
 
 							If evenRows Then
 								If isEvenRow Then
@@ -325,7 +325,7 @@ Partial Public Class MainWin
 							End If
 
 						' Columns go left to right, and column 0 runs bottom to top.
-						Case 3
+						Case SWEEP_BTM_TP_LFT_RT
 
 							If isEvenCol Then
 								If mCurrentRow < mRows - 1 Then
@@ -351,7 +351,7 @@ Partial Public Class MainWin
 							End If
 
 						' Columns go right to left, and the rightmost always runs bottom to top.
-						Case 4
+						Case SWEEP_BTM_TP_RT_LFT
 							If evenCols Then
 								If isEvenCol Then
 									If mCurrentRow > 0 Then
@@ -396,7 +396,7 @@ Partial Public Class MainWin
 							End If
 
                         ' Rows go top to bottom, and row 0 runs right to left.
-                        Case 5
+                        Case SWEEP_RT_LFT_TP_BTM
 
                             If isEvenRow Then
                                 If mCurrentCol < mCols - 1 Then
@@ -423,7 +423,7 @@ Partial Public Class MainWin
 
 
 						' Columns go left to right, and column 0 runs top to bottom.
-						Case 6
+						Case SWEEP_TP_BTM_LFT_RT
 
 							If isEvenCol Then
 								If mCurrentRow > 0 Then
@@ -449,7 +449,7 @@ Partial Public Class MainWin
 							End If
 
 						' Rows go bottom to top, and the bottom row always runs left to right.
-						Case 7
+						Case SWEEP_LFT_RT_BTM_TP
 
 							If evenRows Then
 								If isEvenRow Then
@@ -571,7 +571,7 @@ Partial Public Class MainWin
 			m2D_H = StatusBar.Top - 1
 
 			StatusBar.Panels(0).Text = MsgNoExmHw
-			StatusBar.Panels(0).Tag = "1"
+			StatusBar.Panels(0).Tag = STATUS_NOHW
 
 			tmrCheckForExaminer.Start()
 
@@ -657,7 +657,7 @@ Partial Public Class MainWin
 					V -= mDataMinValue
 					V = V * 37
 					V = V / mDataRange
-					If V > 36 Then V = 36
+					If V > MAX_COLOR_IDX Then V = MAX_COLOR_IDX
 					If V < 0 Then V = 0
 					x = V
 				End If
@@ -684,14 +684,14 @@ Partial Public Class MainWin
 					' even with chkInverter checked.
 					Return -1
 				Else
-					If V > 36 Then V = 36
+					If V > MAX_COLOR_IDX Then V = MAX_COLOR_IDX
 					x = V
 				End If
 			End If
 
 			' This maps 0 to 36 and 36 to 0.
 			If chkInverter.Checked Then
-				x = 36 - x
+				x = MAX_COLOR_IDX - x
             End If
         End If
 
@@ -735,7 +735,7 @@ Partial Public Class MainWin
     Private Sub PaintSquare(ByVal V As Integer)
         ' This writes to the cell at Grid.Row and Grid.Col, so callers must move the grid there
         ' first.
-        Grid.CellAlignment = 4 'MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter
+        Grid.CellAlignment = MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter
         If V = -9999 Then
             ' Place a target if we moved the examiner prior to collecting a reading
             Grid.Text = ""
@@ -749,7 +749,7 @@ Partial Public Class MainWin
         Else
             ' ConverDataToColor can return -1, and PlotClrArray is indexed 0 to 36.
             If V < 0 Then V = 0
-            If V > 36 Then V = 36
+            If V > MAX_COLOR_IDX Then V = MAX_COLOR_IDX
             If chkShowNumbers.Checked Then
                 Grid.Text = V.ToString
             Else
@@ -802,11 +802,11 @@ Partial Public Class MainWin
     ''' </summary>
     Private Sub SetCollectionMode(ByVal mode As Integer)
         Select Case mode
-            Case 4
+            Case COLLECT_MODE_22PRBAUTO
                 btnTrigger.Text = MsgBtnStartx10
             Case 3
                 btnTrigger.Text = MsgBtnStartx4
-            Case 2
+            Case COLLECT_MODE_AUTO
                 btnTrigger.Text = MsgBtnStart
             Case Else
                 btnTrigger.Text = MsgBtnCapture

@@ -14,7 +14,7 @@ Partial Public Class MainWin
         ' English.
         Select Case Language
 
-            Case Is = 2
+            Case LANGUAGE_GREEK
                 ' The three language items act as a radio group. Each branch clears the other two
                 ' and checks its own.
                 mnuEnglish.Checked = False
@@ -102,7 +102,7 @@ Partial Public Class MainWin
                 wavExaminerNext = "grkExaminerNext.wav"
                 wavExaminerComplete = "grkExaminerComplete.wav"
 
-            Case Is = 3
+            Case LANGUAGE_TURKISH
 
                 mnuEnglish.Checked = False
                 mnuGreek.Checked = False
@@ -262,13 +262,13 @@ Partial Public Class MainWin
         End Select
 
         'Fix up connected/disconnected text in status bar
-        If StatusBar.Panels(0).Tag Is "1" Then
-            ' A tag of "1" shows the no-hardware text. Is compares object references, so this
-            ' matches only when Tag holds the same interned string instance, as a "1" literal
+        If StatusBar.Panels(0).Tag Is STATUS_NOHW Then
+            ' A tag of STATUS_NOHW shows the no-hardware text. Is compares object references, so this
+            ' matches only when Tag holds the same interned string instance, as the constant
             ' does. An equal string built at run time would not match.
             StatusBar.Panels(0).Text = MsgNoExmHw
-        ElseIf StatusBar.Panels(0).Tag Is "3" Then
-            ' A tag of "3" shows the disconnected text, under the same reference rule.
+        ElseIf StatusBar.Panels(0).Tag Is STATUS_DISCONN Then
+            ' A tag of STATUS_DISCONN shows the disconnected text, under the same reference rule.
             StatusBar.Panels(0).Text = MsgHwDiscon
         Else
             ' Any other tag, including Nothing, shows the connected text.

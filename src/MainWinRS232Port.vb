@@ -121,7 +121,7 @@ Partial Public Class MainWin
                 changedDims = True
                 ' Entering collection mode 4 powers 5V and arms the one-time 2000 pulse off
                 ' for the next x4 or x10 start.
-                If mCollectionMode = 4 Then
+                If mCollectionMode = COLLECT_MODE_22PRBAUTO Then
                     Call TurnOn5V()
                     FrstTime_22PrbAuto_2SecOffPulse = True
                 End If
@@ -168,7 +168,7 @@ Partial Public Class MainWin
             End If
             ' mSweepDir indexes the arrow image list, so it must be a valid index in both
             ' lists. Collection mode 4 uses the second list.
-            If mCollectionMode = 4 Then
+            If mCollectionMode = COLLECT_MODE_22PRBAUTO Then
                 Me.picDirArrow.Image = Me.imglstDirArrows2.Images.Item(mSweepDir)
             Else
                 Me.picDirArrow.Image = Me.imglstDirArrows.Images.Item(mSweepDir)
@@ -182,7 +182,7 @@ Partial Public Class MainWin
             If (mMode <> objOptions.Mode) Then
                 mMode = objOptions.Mode
                 SavedSettings.PutSetting("Mode", mMode)
-                If mMode = 0 Then
+                If mMode = HW_MODE0_PROBES Then
                     chkAbs.Checked = False
                     chkInverter.Checked = False
                     Call TurnOn5V()
@@ -195,8 +195,8 @@ Partial Public Class MainWin
                 End If
             End If
             '7/2/03
-            If mMode = 0 Then
-                If mCollectionMode = 4 Then
+            If mMode = HW_MODE0_PROBES Then
+                If mCollectionMode = COLLECT_MODE_22PRBAUTO Then
                     wavExaminerCapture = wavExaminerNext
                 Else
                     wavExaminerCapture = wavExaminerMove
@@ -208,7 +208,7 @@ Partial Public Class MainWin
             ' The spacing is taken on every OK but saved only when the form closes.
             mTxRxSpacing = objOptions.TxRxSpacing
             '9/13/03
-            If mMode = 0 Then
+            If mMode = HW_MODE0_PROBES Then
                 ' In mode 0 depth grows with spacing: spacing 1 gives 0.5 to 3, spacing 2
                 ' gives 0.556 to 6, and spacing 3 gives 0.612 to 9. Other modes use a fixed
                 ' 0.3 to 3.
@@ -308,15 +308,15 @@ Partial Public Class MainWin
             MsgTrkHwConn = mMakeAndVersion & " PORT " & Str(port).Trim & " DAN BAGLANDI."
             ' Language 2 selects the Greek text, 3 the Turkish text, and anything else
             ' English.
-            If gLanguage = 2 Then
+            If gLanguage = LANGUAGE_GREEK Then
                 MsgHwConn = MsgGrkHwConn
-            ElseIf gLanguage = 3 Then
+            ElseIf gLanguage = LANGUAGE_TURKISH Then
                 MsgHwConn = MsgTrkHwConn
             Else
                 MsgHwConn = MsgEngHwConn
             End If
             Me.StatusBar.Panels(0).Text = MsgHwConn
-            Me.StatusBar.Panels(0).Tag = "2"
+            Me.StatusBar.Panels(0).Tag = STATUS_CONNECTED
             Exit Function
         End If
 
@@ -339,7 +339,7 @@ Partial Public Class MainWin
     ByVal e As System.EventArgs) Handles tmrCheckForExaminer.Tick
         ' Ports 1 to 100 are tried one per tick, wrapping back to 1.
         mPortNo += 1
-        If mPortNo > 100 Then mPortNo = 1
+        If mPortNo > MAX_PORT_NUMBER Then mPortNo = 1
         If CheckForExaminer(mPortNo) Then
             Me.tmrCheckForExaminer.Stop()
             ' Stepping back one means the next scan, after a disconnect, tries this same port
@@ -350,7 +350,7 @@ Partial Public Class MainWin
             'Enable reading.
             System.Windows.Forms.Application.DoEvents()
             '9/9/03
-            If mCollectionMode = 4 Then
+            If mCollectionMode = COLLECT_MODE_22PRBAUTO Then
                 Call TurnOn5V()
                 FrstTime_22PrbAuto_2SecOffPulse = True
             End If
@@ -408,7 +408,7 @@ Partial Public Class MainWin
                         Call AutoReadStop()
 
                     Else
-                        If mCollectionMode = 4 Then
+                        If mCollectionMode = COLLECT_MODE_22PRBAUTO Then
                             'If version is Explorer 1.1, then we have to go through and pulse off(fast) the Examiner
                             '9/9/03
                             tmrReading.Enabled = False
@@ -435,7 +435,7 @@ Partial Public Class MainWin
                 ComPort.ClearInputBuffer()
                 ComPort.Close()
                 Me.StatusBar.Panels(0).Text = MsgHwDiscon
-                Me.StatusBar.Panels(0).Tag = "3"
+                Me.StatusBar.Panels(0).Tag = STATUS_DISCONN
                 Me.tmrCheckForExaminer.Start()
                 System.Windows.Forms.Application.DoEvents()
             End If
@@ -755,7 +755,7 @@ Partial Public Class MainWin
                 ' Both sizes must be 1 to 50. SetupGrid runs before any data row is read, so a
                 ' failure in the rows below leaves the resized grid, and the error path then
                 ' clears it.
-                If ((col > 0 And col <= 50) And (mBackupRows > 0 And mBackupRows <= 50)) Then
+                If ((col > 0 And col <= MAX_COLS) And (mBackupRows > 0 And mBackupRows <= MAX_ROWS)) Then
                     mCols = col
                     mRows = mBackupRows
                     ' A version 2 file's own sweep direction and collection mode plan the grid.
@@ -775,7 +775,7 @@ Partial Public Class MainWin
                         ' This follows the same order as the options dialog: SetCollectionMode
                         ' first, then 5V and the pulse flag for collection mode 4.
                         Call SetCollectionMode(mCollectionMode)
-                        If mCollectionMode = 4 Then
+                        If mCollectionMode = COLLECT_MODE_22PRBAUTO Then
                             Call TurnOn5V()
                             FrstTime_22PrbAuto_2SecOffPulse = True
                         End If
@@ -783,18 +783,18 @@ Partial Public Class MainWin
                         mAutoScaleData = mainBarOpts.AutoScaleData
                         Call ScalingControls_HideShow(mAutoScaleData) 'v1.0
                         mInterval = mainBarOpts.Interval
-                        If mCollectionMode = 4 Then
+                        If mCollectionMode = COLLECT_MODE_22PRBAUTO Then
                             Me.picDirArrow.Image = Me.imglstDirArrows2.Images.Item(mSweepDir)
                         Else
                             Me.picDirArrow.Image = Me.imglstDirArrows.Images.Item(mSweepDir)
                         End If
                         mGain = mainBarOpts.Gain
                         mMode = mainBarOpts.Mode
-                        If mMode = 0 Then
+                        If mMode = HW_MODE0_PROBES Then
                             chkAbs.Checked = False
                             chkInverter.Checked = False
                             '7/2/03
-                            If mCollectionMode = 4 Then
+                            If mCollectionMode = COLLECT_MODE_22PRBAUTO Then
                                 wavExaminerCapture = wavExaminerNext
                             Else
                                 wavExaminerCapture = wavExaminerMove
@@ -808,7 +808,7 @@ Partial Public Class MainWin
 
                         mTxRxSpacing = mainBarOpts.TxRxSpacing
                         '9/13/03
-                        If mMode = 0 Then
+                        If mMode = HW_MODE0_PROBES Then
                             ' This is the same depth rule as in the options dialog: spacing 2
                             ' gives 0.556 to 6.
                             mMinDepthOfPenetration = 0.5 + (0.056 * (mTxRxSpacing - 1))

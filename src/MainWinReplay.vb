@@ -101,15 +101,15 @@ Partial Public Class MainWin
         mnuView.Enabled = False
         mnuHelp.Enabled = False
         btnTrigger.Enabled = False
-        ' With 2, the first pass skips the wait on 3, takes the backup and clears the grid, then
-        ' switches to 3 and waits for 1 or -1.
-        gReplayCommand = 2
+        ' With REPLAY_REWIND, the first pass skips the wait on REPLAY_STOP, takes the backup and clears the grid, then
+        ' switches to REPLAY_STOP and waits for REPLAY_PLAY or REPLAY_CLOSED.
+        gReplayCommand = REPLAY_REWIND
 
         ' Load replay window
         objReplay.Show()
 
         ' Play until we are told to quit
-        Do Until gReplayCommand = -1
+        Do Until gReplayCommand = REPLAY_CLOSED
 
             ' Wait for another command (Rewind, Play, Stop)
             objReplay.btnPlay.Enabled = True
@@ -117,9 +117,9 @@ Partial Public Class MainWin
             objReplay.btnRewind.Enabled = False
             objReplay.btnStop.Enabled = False
 
-            ' Reached with 3 after a sweep ended while playing. It holds the loop until another
+            ' Reached with REPLAY_STOP after a sweep ended while playing. It holds the loop until another
             ' command arrives.
-            Do While gReplayCommand = 3
+            Do While gReplayCommand = REPLAY_STOP
                 System.Windows.Forms.Application.DoEvents()
             Loop
 
@@ -139,17 +139,17 @@ Partial Public Class MainWin
             ' the loop entirely.
             mLastCellCaptured = False
 
-            If gReplayCommand = 2 Then
-                gReplayCommand = 3
+            If gReplayCommand = REPLAY_REWIND Then
+                gReplayCommand = REPLAY_STOP
             End If
 
             ' Loop until we are told to play or to quit
-            Do While gReplayCommand <> 1 And gReplayCommand <> -1
+            Do While gReplayCommand <> REPLAY_PLAY And gReplayCommand <> REPLAY_CLOSED
                 System.Windows.Forms.Application.DoEvents()
             Loop
 
             ' If we are quitting, then exit the play loop
-            If gReplayCommand = -1 Then
+            If gReplayCommand = REPLAY_CLOSED Then
                 Exit Do
             End If
 
@@ -158,26 +158,26 @@ Partial Public Class MainWin
             Do Until mLastCellCaptured
 
                 Select Case gReplayCommand
-                    Case 1              ' PLAY button pressed
+                    Case REPLAY_PLAY             ' PLAY button pressed
                         objReplay.btnPlay.Enabled = False
                         objReplay.btnPause.Enabled = True
                         objReplay.btnRewind.Enabled = True
                         objReplay.btnStop.Enabled = True
 
-                    Case 0              ' PAUSE button pressed
+                    Case REPLAY_PAUSE             ' PAUSE button pressed
                         objReplay.btnPlay.Enabled = True
                         objReplay.btnPause.Enabled = False
                         objReplay.btnRewind.Enabled = True
                         objReplay.btnStop.Enabled = True
 
-                        Do While gReplayCommand = 0
+                        Do While gReplayCommand = REPLAY_PAUSE
                             System.Windows.Forms.Application.DoEvents()
                         Loop
-                        ' A 2 or 3 abandons this sweep: the data is restored below and the outer
-                        ' loop starts a fresh pass. Any other value (1 or -1) goes to the Else
-                        ' branch and shows one more cell. A -1 then ends the sweep at Case Else on
+                        ' A rewind or stop abandons this sweep: the data is restored below and the outer
+                        ' loop starts a fresh pass. Any other value (play or close) goes to the Else
+                        ' branch and shows one more cell. A close then ends the sweep at Case Else on
                         ' the next turn.
-                        If gReplayCommand = 2 Or gReplayCommand = 3 Then
+                        If gReplayCommand = REPLAY_REWIND Or gReplayCommand = REPLAY_STOP Then
                             objReplay.btnRewind.Enabled = False
                             objReplay.btnStop.Enabled = False
                             Exit Do
@@ -186,7 +186,7 @@ Partial Public Class MainWin
                             objReplay.btnPause.Enabled = True
                         End If
 
-                    ' Values 2, 3 and -1 end the sweep here, before the current cell is shown.
+                    ' Rewind, stop and close end the sweep here, before the current cell is shown.
                     Case Else   ' Any other button was pressed, stop replaying this sweep
                         objReplay.btnPlay.Enabled = True
                         objReplay.btnPause.Enabled = False
@@ -269,11 +269,11 @@ Partial Public Class MainWin
 
                 ' Mode 4 replays in short straight sweeps. Each step moves one cell, and the sweep
                 ' ends once mAutoCount reaches 10 or the position passes the grid edge.
-                If mCollectionMode = 4 Then
+                If mCollectionMode = COLLECT_MODE_22PRBAUTO Then
                     mLastCellCaptured = False
                     ' Move to the next cell
                     Select Case mSweepDir
-                        Case 0
+                        Case _22PRBAUTO_SWEEPDIR_RIGHT
                             Me.mAutoCount = Me.mAutoCount + 1
                             Me.mCurrentCol = Me.mCurrentCol + 1
                             ' Passing the edge wraps to column 0 of the next row and clears
@@ -302,7 +302,7 @@ Partial Public Class MainWin
 
                         ' Same rule down a column: passing mRows - 1 wraps to row 0 of the next
                         ' column.
-                        Case 1
+                        Case _22PRBAUTO_SWEEPDIR_DOWN
                             Me.mAutoCount = Me.mAutoCount + 1
                             Me.mCurrentRow = Me.mCurrentRow + 1
                             If Me.mAutoCount = 10 Or Me.mCurrentRow >= mRows Then
@@ -325,7 +325,7 @@ Partial Public Class MainWin
 
                         ' Same rule toward lower columns: passing column 0 wraps to mCols - 1 on
                         ' the next row.
-                        Case 2
+                        Case _22PRBAUTO_SWEEPDIR_LEFT
                             Me.mAutoCount = Me.mAutoCount + 1
                             Me.mCurrentCol = Me.mCurrentCol - 1
                             If Me.mAutoCount = 10 Or Me.mCurrentCol < 0 Then
@@ -348,7 +348,7 @@ Partial Public Class MainWin
 
                         ' Same rule toward lower rows: passing row 0 wraps to mRows - 1 in the
                         ' next column.
-                        Case 3
+                        Case _22PRBAUTO_SWEEPDIR_UP
                             Me.mAutoCount = Me.mAutoCount + 1
                             Me.mCurrentRow = Me.mCurrentRow - 1
                             If Me.mAutoCount = 10 Or Me.mCurrentRow < 0 Then
@@ -414,7 +414,7 @@ Partial Public Class MainWin
                         ' toward lower. Example with 3 columns, starting at row 0 column 0:
                         ' columns 0, 1, 2, then row 1 at columns 2, 1, 0, then row 2 at column 0.
                         ' Done once the row passes mRows - 1.
-                        Case 0
+                        Case SWEEP_LFT_RT_TP_BTM
                             ' Watch sweep pattern
                             If tmpReplayDirUp = True Then
                                 If Me.mCurrentCol > 0 Then
@@ -449,7 +449,7 @@ Partial Public Class MainWin
 
                         ' Columns in falling order, with the row index rising in column mCols - 1
                         ' and alternating per column. Done once the column drops below 0.
-                        Case 1
+                        Case SWEEP_TP_BTM_RT_LFT
                             If tmpReplayLastCellCaptured = True Then
                                 If tmpReplayDirLeft = True Then
                                     If Me.mCurrentRow < mRows - 1 Then
@@ -506,7 +506,7 @@ Partial Public Class MainWin
 
                         ' Rows in falling order, with row mRows - 1 running toward lower columns
                         ' and the direction alternating per row. Done once the row drops below 0.
-                        Case 2
+                        Case SWEEP_RT_LFT_BTM_TP
                             ' Watch sweep pattern
                             If tmpReplayAutoOn = True Then
                                 If tmpReplayDirUp = True Then
@@ -566,7 +566,7 @@ Partial Public Class MainWin
                         ' Columns in rising order: odd columns with the row index rising, even
                         ' columns with it falling, so column 0 runs toward row 0. Done once the
                         ' column passes mCols - 1.
-                        Case 3
+                        Case SWEEP_BTM_TP_LFT_RT
                             If tmpReplayDirLeft = True Then
                                 If Me.mCurrentRow < mRows - 1 Then
                                     Me.mCurrentRow = Me.mCurrentRow + 1
@@ -600,7 +600,7 @@ Partial Public Class MainWin
 
                         ' Columns in falling order, with column mCols - 1 running toward row 0.
                         ' Done once the column drops below 0.
-                        Case 4
+                        Case SWEEP_BTM_TP_RT_LFT
                             ' Watch sweep pattern
                             If tmpReplayLastCellCaptured = True Then
                                 If tmpReplayDirLeft = True Then
@@ -659,7 +659,7 @@ Partial Public Class MainWin
                         ' Rows in rising order: odd rows toward higher columns, even rows toward
                         ' lower, so row 0 runs toward column 0. Done once the row passes mRows -
                         ' 1.
-                        Case 5
+                        Case SWEEP_RT_LFT_TP_BTM
                             If tmpReplayDirUp = True Then
                                 If Me.mCurrentCol < mCols - 1 Then
                                     Me.mCurrentCol = Me.mCurrentCol + 1
@@ -694,7 +694,7 @@ Partial Public Class MainWin
                         ' Columns in rising order: odd columns toward row 0, even columns away
                         ' from it, so column 0 runs with the row index rising. Done once the
                         ' column passes mCols - 1.
-                        Case 6
+                        Case SWEEP_TP_BTM_LFT_RT
                             If tmpReplayDirLeft = True Then
                                 If Me.mCurrentRow > 0 Then
                                     Me.mCurrentRow = Me.mCurrentRow - 1
@@ -728,7 +728,7 @@ Partial Public Class MainWin
 
                         ' Rows in falling order, with row mRows - 1 running toward higher columns.
                         ' Done once the row drops below 0.
-                        Case 7
+                        Case SWEEP_LFT_RT_BTM_TP
                             If tmpReplayAutoOn = True Then
                                 ' Watch sweep pattern
                                 If tmpReplayDirUp = True Then
@@ -813,10 +813,10 @@ Partial Public Class MainWin
             Next
 
             ' If we were playing, save that point
-            If gReplayCommand = 1 Then
-                ' A sweep that ended on its own while playing returns to 3, so the next pass waits
+            If gReplayCommand = REPLAY_PLAY Then
+                ' A sweep that ended on its own while playing returns to REPLAY_STOP, so the next pass waits
                 ' at the top instead of replaying at once.
-                gReplayCommand = 3
+                gReplayCommand = REPLAY_STOP
             End If
         Loop
 
@@ -903,7 +903,7 @@ Partial Public Class MainWin
 
     Private Sub mnuEnglish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuEnglish.Click
         ' Set the language to english
-        gLanguage = 1
+        gLanguage = LANGUAGE_ENGLISH
         ' The number is stored under "Language" before SetLanguage applies it. English, Greek and
         ' Turkish use 1, 2 and 3.
         SavedSettings.PutSetting("Language", gLanguage)
@@ -912,14 +912,14 @@ Partial Public Class MainWin
 
     Private Sub mnuGreek_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuGreek.Click
         ' Set the language to greek
-        gLanguage = 2
+        gLanguage = LANGUAGE_GREEK
         SavedSettings.PutSetting("Language", gLanguage)
         SetLanguage(gLanguage)
     End Sub
 
     Private Sub mnuTurkish_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuTurkish.Click
         ' Set the language to turkish
-        gLanguage = 3
+        gLanguage = LANGUAGE_TURKISH
         SavedSettings.PutSetting("Language", gLanguage)
         SetLanguage(gLanguage)
     End Sub

@@ -307,7 +307,7 @@ Partial Public Class MainWin
                 PlayWav(wavExaminerWelcome)
                 PaintGrid()
                 ' Turn On 5V
-                If mCollectionMode = 4 Then TurnOn5V()
+                If mCollectionMode = COLLECT_MODE_22PRBAUTO Then TurnOn5V()
             End If
         End If
         ' Lets the form repaint between fade steps.
@@ -408,8 +408,8 @@ Partial Public Class MainWin
         Dim cp As New CellProps
 
         ' Cell editing is ignored while a replay command is active, that is, whenever
-        ' gReplayCommand is not -1.
-        If gReplayCommand <> -1 Then Exit Sub
+        ' gReplayCommand is not REPLAY_CLOSED.
+        If gReplayCommand <> REPLAY_CLOSED Then Exit Sub
 
         Dim ReadingWasRunning As Boolean = False
         Dim CheckForExaminerThreadWasRunning As Boolean = False
@@ -445,7 +445,7 @@ Partial Public Class MainWin
             tmpd = gData(mCurrentCol, mCurrentRow)
             ' Negative readings are treated by their size, so -300 and 300 give the same depth.
             If tmpd < 0 Then tmpd = tmpd * (-1)
-            If mMode = 1 Then
+            If mMode = HW_MODE1_MAGNET Then
                 ' Open 
                 tmpd = (origionalDepth - depth) * tmpd / 890
                 tmpd = tmpd + depth
@@ -511,7 +511,7 @@ Partial Public Class MainWin
         If Pesgo1.Visible Then UpdateContourPlot()
 
         ' Collection mode 4 needs the 5V supply and the first-time flag set again after a clear.
-        If mCollectionMode = 4 Then
+        If mCollectionMode = COLLECT_MODE_22PRBAUTO Then
             TurnOn5V()
             FrstTime_22PrbAuto_2SecOffPulse = True
         End If

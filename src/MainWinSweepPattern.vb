@@ -55,11 +55,11 @@ Partial Public Class MainWin
         ' "RELATIVE LOCATION ID"  is derived from relative cell position matrix (based on current starting location and pattern directions)
 
         ' Collection mode 4: raster scan, every Sweep runs in the same direction
-        If mCollectionMode = 4 Then
+        If mCollectionMode = COLLECT_MODE_22PRBAUTO Then
             ' Case Else takes 3 and any larger value, so raster directions above 2 are planned as
             ' vertical from the lower left.
             Select Case mSweepDir
-                Case 0
+                Case _22PRBAUTO_SWEEPDIR_RIGHT
                     ' horizontal from upper left, Sweeps are rows
                     mCurrentRow = 0
                     mCurrentCol = 0
@@ -85,7 +85,7 @@ Partial Public Class MainWin
                             lCurrCell += 1
                         Next
                     Next
-                Case 1
+                Case _22PRBAUTO_SWEEPDIR_DOWN
                     mCurrentCol = 0
                     mCurrentRow = 0
                     ' vertical from upper left, Sweeps are cols
@@ -105,7 +105,7 @@ Partial Public Class MainWin
                             lCurrCell += 1
                         Next
                     Next
-                Case 2
+                Case _22PRBAUTO_SWEEPDIR_LEFT
                     mCurrentCol = mCols - 1
                     mCurrentRow = 0
                     ' horizontal from upper right, Sweeps are rows, right to left
@@ -157,7 +157,7 @@ Partial Public Class MainWin
         Select Case mSweepDir
             ' Each case puts mCurrentRow and mCurrentCol on the cell that gets AbsLoc 1, so a new
             ' start corner needs both the formulas and these two values changed together.
-            Case 0
+            Case SWEEP_LFT_RT_TP_BTM
                 mCurrentRow = 0
                 mCurrentCol = 0
                 ' MODE 1  horizontal from upper left, S shaped Sweep (rows), continue until aborted
@@ -185,7 +185,7 @@ Partial Public Class MainWin
                         lCurrCell += 1
                     Next
                 Next
-            Case 1
+            Case SWEEP_TP_BTM_RT_LFT
                 mCurrentCol = mCols - 1
                 mCurrentRow = 0
                 ' MODE 2  vertical from upper right, S shaped Sweep (cols), continue until aborted
@@ -238,7 +238,7 @@ Partial Public Class MainWin
                         Next
                     Next
                 End If
-            Case 2
+            Case SWEEP_RT_LFT_BTM_TP
                 mCurrentCol = mCols - 1
                 mCurrentRow = mRows - 1
                 ' MODE 3  horizontal from lower right, S shaped Sweep (rows), continue until aborted
@@ -289,7 +289,7 @@ Partial Public Class MainWin
                         Next
                     Next
                 End If
-            Case 3
+            Case SWEEP_BTM_TP_LFT_RT
                 mCurrentCol = 0
                 mCurrentRow = mRows - 1
                 ' MODE 4  vertical from lower left, S shaped Sweep (cols), continue until aborted
@@ -315,7 +315,7 @@ Partial Public Class MainWin
                         lCurrCell += 1
                     Next
                 Next
-            Case 4
+            Case SWEEP_BTM_TP_RT_LFT
                 mCurrentCol = mCols - 1
                 mCurrentRow = mRows - 1
                 ' MODE 5  vertical from lower right, S shaped Sweep (cols), continue until aborted
@@ -366,7 +366,7 @@ Partial Public Class MainWin
                         Next
                     Next
                 End If
-            Case 5
+            Case SWEEP_RT_LFT_TP_BTM
                 mCurrentCol = mCols - 1
                 mCurrentRow = 0
                 ' MODE 6  horizontal from upper right, S shaped Sweep (rows), continue until aborted
@@ -392,7 +392,7 @@ Partial Public Class MainWin
                         lCurrCell += 1
                     Next
                 Next
-            Case 6
+            Case SWEEP_TP_BTM_LFT_RT
                 mCurrentCol = 0
                 mCurrentRow = 0
                 ' MODE 7  vertical from upper left, S shaped Sweep (cols), continue until aborted

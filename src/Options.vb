@@ -71,14 +71,14 @@ Public Class Options
 
     ' The serpentine directions 0, 2, 5 and 7 and the raster directions 0 and 2 sweep along rows.
     Private Function IsHorizontal() As Boolean
-        If CollectionMode = COLLECT_MODE_22PRBAUTO Then Return SweepDir = 0 Or SweepDir = 2
-        Return SweepDir = 0 Or SweepDir = 2 Or SweepDir = 5 Or SweepDir = 7
+        If CollectionMode = COLLECT_MODE_22PRBAUTO Then Return SweepDir = _22PRBAUTO_SWEEPDIR_RIGHT Or SweepDir = _22PRBAUTO_SWEEPDIR_LEFT
+        Return SweepDir = SWEEP_LFT_RT_TP_BTM Or SweepDir = SWEEP_RT_LFT_BTM_TP Or SweepDir = SWEEP_RT_LFT_TP_BTM Or SweepDir = SWEEP_LFT_RT_BTM_TP
     End Function
 
     ' Collection mode 4 has only the four directions of the second arrow list.
     Private Sub ShowSweepDir()
         If CollectionMode = COLLECT_MODE_22PRBAUTO Then
-            If SweepDir > 3 Then SweepDir = 0
+            If SweepDir > _22PRBAUTO_SWEEPDIR_UP Then SweepDir = _22PRBAUTO_SWEEPDIR_RIGHT
             picSweepDir.Image = imglstDirArrows2.Images(SweepDir)
         Else
             picSweepDir.Image = imglstDirArrows.Images(SweepDir)

@@ -46,22 +46,22 @@ Public Class Replay
     End Sub
 
     Private Sub btnRewind_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnRewind.Click
-        gReplayCommand = 2
+        gReplayCommand = REPLAY_REWIND
 
     End Sub
 
     Private Sub btnPlay_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPlay.Click
-        gReplayCommand = 1
+        gReplayCommand = REPLAY_PLAY
 
     End Sub
 
     Private Sub btnPause_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnPause.Click
-        gReplayCommand = 0
+        gReplayCommand = REPLAY_PAUSE
 
     End Sub
 
     Private Sub btnStop_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnStop.Click
-        gReplayCommand = 3
+        gReplayCommand = REPLAY_STOP
 
 
     End Sub
@@ -69,10 +69,10 @@ Public Class Replay
 
 
     ''' <summary>
-    ''' Setting -1 tells the replay side the toolbar is gone, overwriting whatever command was last
+    ''' Setting REPLAY_CLOSED tells the replay side the toolbar is gone, overwriting whatever command was last
     ''' set.
     ''' </summary>
     Private Sub Replay_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
-        gReplayCommand = -1
+        gReplayCommand = REPLAY_CLOSED
     End Sub
 End Class

@@ -205,7 +205,7 @@ Public Class Three3D
                         iDataRow = SweepCtr * iSubsets + PointCtr
                         DataValue = gDataAsColors(CollectionPoint, CollectionSweepLine)
                         ' Flips a colour index in 0..36, e.g. 10 becomes 26.
-                        If InvertColors = True Then DataValue = 36 - CDbl(DataValue)
+                        If InvertColors = True Then DataValue = MAX_COLOR_IDX - DataValue
                         ' Null cells keep -9999 so the pass below can still find them.
                         If iYVals(iDataRow) <> Pe3do1.PeData.NullDataValue Then
                             ' Maps the colour index onto the data range as index * range / 37 +
@@ -349,12 +349,12 @@ Public Class Three3D
         Pe3do1.PeString.YAxisLabel = msgEXDATA
         ' In mode 4 only directions 0 to 3 have their own case; any other value falls to the
         ' sweep-lines-on-X layout.
-        If CollectionMode = 4 Then
+        If CollectionMode = COLLECT_MODE_22PRBAUTO Then
             Select Case SweepDir
-                Case 0, 2
+                Case _22PRBAUTO_SWEEPDIR_RIGHT, _22PRBAUTO_SWEEPDIR_LEFT
                     Pe3do1.PeString.XAxisLabel = msgPOINTS
                     Pe3do1.PeString.ZAxisLabel = msgSWEEPLINES
-                Case 1, 3
+                Case _22PRBAUTO_SWEEPDIR_DOWN, _22PRBAUTO_SWEEPDIR_UP
                     Pe3do1.PeString.XAxisLabel = msgSWEEPLINES
                     Pe3do1.PeString.ZAxisLabel = msgPOINTS
                 Case Else
@@ -363,10 +363,10 @@ Public Class Three3D
             End Select
         Else
             Select Case SweepDir
-                Case 0, 2, 5, 7
+                Case SWEEP_LFT_RT_TP_BTM, SWEEP_RT_LFT_BTM_TP, SWEEP_RT_LFT_TP_BTM, SWEEP_LFT_RT_BTM_TP
                     Pe3do1.PeString.XAxisLabel = msgPOINTS
                     Pe3do1.PeString.ZAxisLabel = msgSWEEPLINES
-                Case 1, 3, 4, 6
+                Case SWEEP_TP_BTM_RT_LFT, SWEEP_BTM_TP_LFT_RT, SWEEP_BTM_TP_RT_LFT, SWEEP_TP_BTM_LFT_RT
                     Pe3do1.PeString.XAxisLabel = msgSWEEPLINES
                     Pe3do1.PeString.ZAxisLabel = msgPOINTS
                 Case Else
@@ -439,7 +439,7 @@ Public Class Three3D
 
             ' 2 selects Greek, 3 Turkish and anything else English. The Y-axis label is the same
             ' in all three.
-            Case 2
+            Case LANGUAGE_GREEK
                 Me.Text = "Τρισδιάστατη παράσταση του EXAMINER"
                 optSurfacePolyBorders.Text = "Επιφάνεια  πολυγώνων"
                 cmdRefresh.Text = "ΑΝΑΝΕΩΣΗ"
@@ -448,7 +448,7 @@ Public Class Three3D
                 msgPOINTS = "POINTS"
                 msgSWEEPLINES = "SWEEP LINES"
 
-            Case 3
+            Case LANGUAGE_TURKISH
                 Me.Text = "EXAMINER 3D Goruntu"
                 optSurfacePolyBorders.Text = "Yuzey cokgen sinir cizgileri"
                 cmdRefresh.Text = "Yenile"

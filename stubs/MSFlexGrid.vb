@@ -14,6 +14,10 @@ Namespace MSFlexGridLib
         flexResizeNone = 0
     End Enum
 
+    Public Enum AlignmentSettings
+        flexAlignCenterCenter = 4
+    End Enum
+
 End Namespace
 
 Namespace AxMSFlexGridLib
