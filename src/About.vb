@@ -1,6 +1,6 @@
 Public Class About
 
-    Private Sub frmAbout_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub About_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Label1.Text = gNameAndVersion
         If gLanguage = LANGUAGE_TYPES.GREEK Then
             Me.Text = "Σχετικά EXAMINER"

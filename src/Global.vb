@@ -193,7 +193,7 @@ Module [Global]
             End
         End If
 
-        Dim sck As New MainWin
+        Dim mainWindow As New MainWin
         gShowSplash = SavedSettings.GetSetting("ShowSplash", True)
         Dim Spl As New Splash
         If gShowSplash Then Spl.ShowDialog()
@@ -245,13 +245,13 @@ Module [Global]
             gcol(2, i) = &HFFC00000 + (Col * &H100)
         Next
 
-        sck.FirstTime = True
+        mainWindow.FirstTime = True
         If gShowSplash Then Spl.Hide()
         Spl.Dispose()
         Cursor.Current = Cursors.Default
 
         gReplayCommand = REPLAY_CLOSED
-        Application.Run(sck)
+        Application.Run(mainWindow)
 
         If gLanguage = LANGUAGE_GREEK Then
             PlaySound("grkExaminerBye.wav", 0, SND_FILENAME)
@@ -261,7 +261,7 @@ Module [Global]
             PlaySound("engExaminerBye.wav", 0, SND_FILENAME)
         End If
 
-        sck.Dispose()
+        mainWindow.Dispose()
     End Function
 
     Public Function PrevInstance() As Boolean

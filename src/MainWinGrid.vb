@@ -9,14 +9,14 @@ Partial Public Class MainWin
 
 	Private Sub CaptureAndShift(ByVal shift As Boolean)
 		Dim RescalePlot As Boolean, min As Integer, max As Integer, v As Integer, i As Integer, ii As Integer
-		Dim evenRows As Boolean, evenCols As Boolean, isEvenCol As Boolean, isEvenRow As Boolean
+		Dim evenRows As Boolean, evenCols As Boolean, isOddCol As Boolean, isOddRow As Boolean
 
 		' gData is what PaintGrid converts; gUnscaledData feeds the min/max scan.
 		gData(mCurrentCol, mCurrentRow) = mCurrentReading
 		gUnscaledData(mCurrentCol, mCurrentRow) = mCurrentReading
 
 		' The bounds start outside the expected readings, so the first recorded value replaces
-		' both. If every cell is still -9999, mDataRange is -2048, and ConverDataToColor maps that
+		' both. If every cell is still -9999, mDataRange is -2048, and ConvertDataToColor maps that
 		' to index 0.
 		max = -1024
 		min = 1024
@@ -53,7 +53,7 @@ Partial Public Class MainWin
 		Else
 			' Only the current cell is recoloured. PaintSquare writes to the cell at Grid.Row and
 			' Grid.Col, which the previous step left on mCurrentRow and mCurrentCol.
-			gDataAsColors(mCurrentCol, mCurrentRow) = Me.ConverDataToColor(mCurrentReading)
+			gDataAsColors(mCurrentCol, mCurrentRow) = Me.ConvertDataToColor(mCurrentReading)
 			PaintSquare(gDataAsColors(mCurrentCol, mCurrentRow))
 			If Pesgo1.Visible Then UpdateContourPlot()
 		End If
@@ -165,28 +165,26 @@ Partial Public Class MainWin
 							End If
                     End Select
 
-				' Serpentine sweeps. isEvenCol and isEvenRow are True when the index is odd, so
-				' column 0 counts as not even and column 1 as even. The branches below are written
-				' against that meaning.
+				' Serpentine sweeps. isOddCol and isOddRow tell which way the current line runs.
 				Case Else
-					' Caclulate if the next cell is the last cell
+					' Calculate if the next cell is the last cell
 
 					If mCurrentCol Mod 2 = 0 Then
-						isEvenCol = False
+						isOddCol = False
 					Else
-						isEvenCol = True
+						isOddCol = True
 					End If
 
 					If mCurrentRow Mod 2 = 0 Then
-						isEvenRow = False
+						isOddRow = False
 					Else
-						isEvenRow = True
+						isOddRow = True
 					End If
 
 
 					' The parity of the row or column count sets which way the first line runs
 					' when a sweep starts from the last row or column. With 5 columns the last
-					' index 4 is "not even"; with 6 it is 5 and "even". The two branches swap, so
+					' index 4 is even; with 6 it is 5 and odd. The two branches swap, so
 					' that edge line runs the same way either time.
 					If mRows Mod 2 = 0 Then
 						evenRows = True
@@ -207,7 +205,7 @@ Partial Public Class MainWin
 						' the step moves down in the same column, so the turn cell is read next.
 						Case SWEEP_LFT_RT_TP_BTM
 
-							If isEvenRow Then
+							If isOddRow Then
 								If mCurrentCol > 0 Then
 									mCurrentCol -= 1
 									PlayWav(wavExaminerCapture)
@@ -236,7 +234,7 @@ Partial Public Class MainWin
 						Case SWEEP_TP_BTM_RT_LFT
 
 							If evenCols Then
-								If isEvenCol Then
+								If isOddCol Then
 									If mCurrentRow < mRows - 1 Then
 										mCurrentRow += 1
 										PlayWav(wavExaminerCapture)
@@ -254,7 +252,7 @@ Partial Public Class MainWin
 									End If
 								End If
 							Else
-								If isEvenCol Then
+								If isOddCol Then
 									If mCurrentRow > 0 Then
 										mCurrentRow -= 1
 										PlayWav(wavExaminerCapture)
@@ -282,7 +280,7 @@ Partial Public Class MainWin
 						Case SWEEP_RT_LFT_BTM_TP
 
 							If evenRows Then
-								If isEvenRow Then
+								If isOddRow Then
 									If mCurrentCol > 0 Then
 										mCurrentCol -= 1
 										PlayWav(wavExaminerCapture)
@@ -300,7 +298,7 @@ Partial Public Class MainWin
 									End If
 								End If
 							Else
-								If isEvenRow Then
+								If isOddRow Then
 									If mCurrentCol < mCols - 1 Then
 										mCurrentCol += 1
 										PlayWav(wavExaminerCapture)
@@ -327,7 +325,7 @@ Partial Public Class MainWin
 						' Columns go left to right, and column 0 runs bottom to top.
 						Case SWEEP_BTM_TP_LFT_RT
 
-							If isEvenCol Then
+							If isOddCol Then
 								If mCurrentRow < mRows - 1 Then
 									mCurrentRow += 1
 									PlayWav(wavExaminerCapture)
@@ -353,7 +351,7 @@ Partial Public Class MainWin
 						' Columns go right to left, and the rightmost always runs bottom to top.
 						Case SWEEP_BTM_TP_RT_LFT
 							If evenCols Then
-								If isEvenCol Then
+								If isOddCol Then
 									If mCurrentRow > 0 Then
 										mCurrentRow -= 1
 										PlayWav(wavExaminerCapture)
@@ -371,7 +369,7 @@ Partial Public Class MainWin
 									End If
 								End If
 							Else
-								If isEvenCol Then
+								If isOddCol Then
 									If mCurrentRow < mRows - 1 Then
 										mCurrentRow += 1
 										PlayWav(wavExaminerCapture)
@@ -398,7 +396,7 @@ Partial Public Class MainWin
                         ' Rows go top to bottom, and row 0 runs right to left.
                         Case SWEEP_RT_LFT_TP_BTM
 
-                            If isEvenRow Then
+                            If isOddRow Then
                                 If mCurrentCol < mCols - 1 Then
                                     mCurrentCol += 1
                                     PlayWav(wavExaminerCapture)
@@ -425,7 +423,7 @@ Partial Public Class MainWin
 						' Columns go left to right, and column 0 runs top to bottom.
 						Case SWEEP_TP_BTM_LFT_RT
 
-							If isEvenCol Then
+							If isOddCol Then
 								If mCurrentRow > 0 Then
 									mCurrentRow -= 1
 									PlayWav(wavExaminerCapture)
@@ -452,7 +450,7 @@ Partial Public Class MainWin
 						Case SWEEP_LFT_RT_BTM_TP
 
 							If evenRows Then
-								If isEvenRow Then
+								If isOddRow Then
 									If mCurrentCol < mCols - 1 Then
 										mCurrentCol += 1
 										PlayWav(wavExaminerCapture)
@@ -470,7 +468,7 @@ Partial Public Class MainWin
 									End If
 								End If
 							Else
-								If isEvenRow Then
+								If isOddRow Then
 									If mCurrentCol > 0 Then
 										mCurrentCol -= 1
 										PlayWav(wavExaminerCapture)
@@ -641,7 +639,7 @@ Partial Public Class MainWin
 	''' Returns a colour index from 0 to 36, passes -9999 through, and returns -1 for a negative
 	''' manually scaled result.
 	''' </summary>
-	Private Function ConverDataToColor(ByVal V As Integer) As Integer
+	Private Function ConvertDataToColor(ByVal V As Integer) As Integer
 		Dim x As Integer
 
 		If V = -9999 Then
@@ -714,7 +712,7 @@ Partial Public Class MainWin
                 Grid.Row = j
                 For i = 0 To mCols - 1
                     Grid.Col = i
-                    gDataAsColors(i, j) = ConverDataToColor(gData(i, j))
+                    gDataAsColors(i, j) = ConvertDataToColor(gData(i, j))
                     PaintSquare(gDataAsColors(i, j))
                 Next
             Next
@@ -747,7 +745,7 @@ Partial Public Class MainWin
 
             Grid.CellBackColor = Color.Black
         Else
-            ' ConverDataToColor can return -1, and PlotClrArray is indexed 0 to 36.
+            ' ConvertDataToColor can return -1, and PlotClrArray is indexed 0 to 36.
             If V < 0 Then V = 0
             If V > MAX_COLOR_IDX Then V = MAX_COLOR_IDX
             If chkShowNumbers.Checked Then

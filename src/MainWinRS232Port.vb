@@ -20,7 +20,7 @@ Partial Public Class MainWin
 
     'PURPOSE: When the user activates the form, start the 
     'timer to fade in the form.
-    Private Sub frmMain_Activated(ByVal sender As Object, _
+    Private Sub MainWin_Activated(ByVal sender As Object, _
     ByVal e As System.EventArgs) Handles Me.Activated
         ' Activated fires each time the form regains focus, so the fade-in restarts on every
         ' activation while FirstTime stays True.
@@ -30,7 +30,7 @@ Partial Public Class MainWin
     End Sub
     'PURPOSE: Handle application closing logic.  Save all
     'settings.
-    Private Sub frmMain_Closing(ByVal sender As Object, _
+    Private Sub MainWin_Closing(ByVal sender As Object, _
     ByVal e As System.ComponentModel.CancelEventArgs) Handles Me.Closing
         Try
             ' If Close throws, the reference is still cleared, but the exception leaves the
@@ -66,7 +66,7 @@ Partial Public Class MainWin
         Dim changedDims As Boolean
         '<<Added 6/13 so reading is suspended while options are chosen.
         Dim wasReadingSuspended As Boolean = False
-        Dim wasAutoReadingSuspended As Boolean = False
+        Dim wasPortScanSuspended As Boolean = False
         ' Reading and the port scan are paused while the dialog is open, and each is restarted
         ' afterwards only if it was running. Auto reading is stopped and is not resumed.
         If tmrReading.Enabled = True Then
@@ -75,7 +75,7 @@ Partial Public Class MainWin
             tmrReading.Enabled = False
         End If
         If tmrCheckForExaminer.Enabled = True Then
-            wasAutoReadingSuspended = True
+            wasPortScanSuspended = True
             tmrCheckForExaminer.Enabled = False
         End If
         'Set up options dialog box with initial values.
@@ -229,7 +229,7 @@ Partial Public Class MainWin
             tmrReading.Enabled = True
         End If
         '8/2/03
-        If wasAutoReadingSuspended Then
+        If wasPortScanSuspended Then
             tmrCheckForExaminer.Enabled = True
         End If
         'makes the arrow keys work
@@ -382,7 +382,7 @@ Partial Public Class MainWin
             ' Str shows non-negative values with a leading space.
             lblReading.Text = Str(mCurrentReading)
             '8/22/03
-            reading = ConverDataToColor(mCurrentReading)
+            reading = ConvertDataToColor(mCurrentReading)
             lblReadingScaled.Text = Str(reading)
             '8/22/03
             If reading = -1 Then '9/23/03
@@ -489,14 +489,14 @@ Partial Public Class MainWin
     Private Sub mnuOpen_Click(ByVal sender As System.Object, _
     ByVal e As System.EventArgs) Handles mnuOpen.Click
         Dim fileNumber As Integer
-        Dim col, row, mBackupRows As Integer
+        Dim col, row, fileRows As Integer
         Dim fileReadType As Integer
-        Dim temp As String
+        Dim errorDetail As String
         Dim dataStr As String
         Dim inputStr As String
         Dim msg As String
         Dim oldFileMsg As String
-        Dim colonPosition As Integer
+        Dim separatorPosition As Integer
         Dim errorFound As Boolean
         Dim dataArrayVal As Integer
 
@@ -517,12 +517,12 @@ Partial Public Class MainWin
 
         errorFound = False
         msg = msgErrorReadingFile & vbCrLf '.......Error reading file:
-        temp = ""
+        errorDetail = ""
 
         Try
             ' An empty name takes the Exit Try path before a file number is assigned.
             If OpenGraph.FileName = "" Then
-                temp = msgInvalidFileName
+                errorDetail = msgInvalidFileName
                 errorFound = True
                 Exit Try
             End If
@@ -534,7 +534,7 @@ Partial Public Class MainWin
             'First line in file tells the file type and version.
             inputStr = LineInput(fileNumber)
             If Not inputStr.StartsWith("Examiner Data File") Then
-                temp = msgInvalidDataFile
+                errorDetail = msgInvalidDataFile
                 errorFound = True
             Else
                 ' Any first line that starts with "Examiner Data File" but not "...V2" is read
@@ -545,208 +545,208 @@ Partial Public Class MainWin
                     fileReadType = 1
                     oldFileMsg = OpenGraph.FileName & vbCrLf & vbCrLf & msgOldFileVer1 & vbCrLf & msgOldFileVer2 & vbCrLf & vbCrLf & msgOldFileVer3
                     MsgBox(oldFileMsg, MsgBoxStyle.Information, mAppTitle)
-                    temp = "Invalid Row x Col."
+                    errorDetail = "Invalid Row x Col."
                     inputStr = LineInput(fileNumber)
                     ' A version 1 size line is "COLSxROWS" with columns first, e.g. "20x30"
-                    ' gives col = 20 and mBackupRows = 30. A line without "x" makes
+                    ' gives col = 20 and fileRows = 30. A line without "x" makes
                     ' Substring(0, -1) throw, which is reported as "Invalid Row x Col."
-                    colonPosition = inputStr.IndexOf("x")
-                    col = CInt(inputStr.Substring(0, colonPosition))
-                    inputStr = inputStr.Remove(0, colonPosition + 1)
-                    mBackupRows = CInt(inputStr.Substring(0, inputStr.Length))
+                    separatorPosition = inputStr.IndexOf("x")
+                    col = CInt(inputStr.Substring(0, separatorPosition))
+                    inputStr = inputStr.Remove(0, separatorPosition + 1)
+                    fileRows = CInt(inputStr.Substring(0, inputStr.Length))
                 Else
                     '"Original Data File for Examiner V2", the only version 2 file...
                     fileReadType = 2
-                    ' Each step sets temp before it reads, so when a later line throws, the
-                    ' Catch leaves temp naming the field that failed and the message below
+                    ' Each step sets errorDetail before it reads, so when a later line throws, the
+                    ' Catch leaves errorDetail naming the field that failed and the message below
                     ' reports it.
-                    temp = "Invalid Mode." & vbCrLf
+                    errorDetail = "Invalid Mode." & vbCrLf
                     ' V2 header lines must appear in this exact order, each as "Key=value". A
                     ' wrong key throws msgFileReadError. A line without "=" makes Substring(0,
                     ' -1) throw. A value CInt or CBool cannot convert throws too. Every one of
                     ' these ends in the Catch.
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "Mode" Then
-                        mainBarOpts.Mode = CInt(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "Mode" Then
+                        mainBarOpts.Mode = CInt(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
 
-                    temp = "Invalid Gain." & vbCrLf
+                    errorDetail = "Invalid Gain." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "Gain" Then
-                        mainBarOpts.Gain = CInt(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "Gain" Then
+                        mainBarOpts.Gain = CInt(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
 
-                    temp = "Invalid ContourPlotVisible." & vbCrLf
+                    errorDetail = "Invalid ContourPlotVisible." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "ContourPlotVisible" Then
-                        mainBarOpts.ContourPlotVisible = CBool(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "ContourPlotVisible" Then
+                        mainBarOpts.ContourPlotVisible = CBool(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
 
-                    temp = "Invalid Rows." & vbCrLf
+                    errorDetail = "Invalid Rows." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "Rows" Then
-                        mainBarOpts.Rows = CInt(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "Rows" Then
+                        mainBarOpts.Rows = CInt(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
 
-                    temp = "Invalid Cols." & vbCrLf
+                    errorDetail = "Invalid Cols." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "Cols" Then
-                        mainBarOpts.Cols = CInt(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "Cols" Then
+                        mainBarOpts.Cols = CInt(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
 
-                    temp = "Invalid Correction." & vbCrLf
+                    errorDetail = "Invalid Correction." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "Correction" Then
-                        mainBarOpts.Correction = CInt(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "Correction" Then
+                        mainBarOpts.Correction = CInt(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
 
-                    temp = "Invalid PlotClrMode." & vbCrLf
+                    errorDetail = "Invalid PlotClrMode." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "PlotClrMode" Then
-                        mainBarOpts.PlotClrMode = CInt(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "PlotClrMode" Then
+                        mainBarOpts.PlotClrMode = CInt(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
 
-                    temp = "Invalid CollectionMode." & vbCrLf
+                    errorDetail = "Invalid CollectionMode." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "CollectionMode" Then
-                        mainBarOpts.CollectionMode = CInt(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "CollectionMode" Then
+                        mainBarOpts.CollectionMode = CInt(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
 
-                    temp = "Invalid Interval." & vbCrLf
+                    errorDetail = "Invalid Interval." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "Interval" Then
-                        mainBarOpts.Interval = CInt(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "Interval" Then
+                        mainBarOpts.Interval = CInt(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
 
-                    temp = "Invalid SweepDir." & vbCrLf
+                    errorDetail = "Invalid SweepDir." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "SweepDir" Then
-                        mainBarOpts.SweepDir = CInt(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "SweepDir" Then
+                        mainBarOpts.SweepDir = CInt(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
 
                     '7/26/03
-                    temp = "Invalid GridLines." & vbCrLf
+                    errorDetail = "Invalid GridLines." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "GridLines" Then
-                        mainBarOpts.ShowGridLines = CBool(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "GridLines" Then
+                        mainBarOpts.ShowGridLines = CBool(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
-                    temp = "Invalid Inverter." & vbCrLf
+                    errorDetail = "Invalid Inverter." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "Inverter" Then
-                        mainBarOpts.Invert = CBool(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "Inverter" Then
+                        mainBarOpts.Invert = CBool(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
-                    temp = "Invalid AbsVal." & vbCrLf
+                    errorDetail = "Invalid AbsVal." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "Abs" Then
-                        mainBarOpts.AbsVal = CBool(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "Abs" Then
+                        mainBarOpts.AbsVal = CBool(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
-                    temp = "Invalid ShowNumbers." & vbCrLf
+                    errorDetail = "Invalid ShowNumbers." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "ShowNumbers" Then
-                        mainBarOpts.ShowNumbers = CBool(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "ShowNumbers" Then
+                        mainBarOpts.ShowNumbers = CBool(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
                     '9/6/03
-                    temp = "Invalid AutoScaleData." & vbCrLf
+                    errorDetail = "Invalid AutoScaleData." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "AutoScaleData" Then
-                        mainBarOpts.AutoScaleData = CBool(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "AutoScaleData" Then
+                        mainBarOpts.AutoScaleData = CBool(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
-                    temp = "Invalid AddSubtract." & vbCrLf
+                    errorDetail = "Invalid AddSubtract." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "AddSubtract" Then
-                        mainBarOpts.AddSubtract = CBool(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "AddSubtract" Then
+                        mainBarOpts.AddSubtract = CBool(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
-                    temp = "Invalid AddSubtractVal." & vbCrLf
+                    errorDetail = "Invalid AddSubtractVal." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "AddSubtractVal" Then
-                        mainBarOpts.AddSubtractVal = CInt(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "AddSubtractVal" Then
+                        mainBarOpts.AddSubtractVal = CInt(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
-                    temp = "Invalid MultiplyDivide." & vbCrLf
+                    errorDetail = "Invalid MultiplyDivide." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "MultiplyDivide" Then
-                        mainBarOpts.MultiplyDivide = CBool(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "MultiplyDivide" Then
+                        mainBarOpts.MultiplyDivide = CBool(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
-                    temp = "Invalid MultiplyDivideVal." & vbCrLf
+                    errorDetail = "Invalid MultiplyDivideVal." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "MultiplyDivideVal" Then
-                        mainBarOpts.MultiplyDivideVal = CInt(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "MultiplyDivideVal" Then
+                        mainBarOpts.MultiplyDivideVal = CInt(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
                     '9/13/03
-                    temp = "Invalid TxRxSpacing." & vbCrLf
+                    errorDetail = "Invalid TxRxSpacing." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
-                    If inputStr.Substring(0, colonPosition) = "TxRxSpacing" Then
-                        mainBarOpts.TxRxSpacing = CInt(inputStr.Substring(colonPosition + 1))
+                    separatorPosition = inputStr.IndexOf("=")
+                    If inputStr.Substring(0, separatorPosition) = "TxRxSpacing" Then
+                        mainBarOpts.TxRxSpacing = CInt(inputStr.Substring(separatorPosition + 1))
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
 
 
-                    temp = "Invalid Data." & vbCrLf
+                    errorDetail = "Invalid Data." & vbCrLf
                     inputStr = LineInput(fileNumber)
-                    colonPosition = inputStr.IndexOf("=")
+                    separatorPosition = inputStr.IndexOf("=")
                     ' The value after "Data=" is not used. The row and column counts come from
                     ' the Rows and Cols lines above.
-                    If inputStr.Substring(0, colonPosition) = "Data" Then
+                    If inputStr.Substring(0, separatorPosition) = "Data" Then
                         col = mainBarOpts.Cols
-                        mBackupRows = mainBarOpts.Rows
+                        fileRows = mainBarOpts.Rows
                     Else
                         Throw New Exception(msgFileReadError)
                     End If
@@ -755,9 +755,9 @@ Partial Public Class MainWin
                 ' Both sizes must be 1 to 50. SetupGrid runs before any data row is read, so a
                 ' failure in the rows below leaves the resized grid, and the error path then
                 ' clears it.
-                If ((col > 0 And col <= MAX_COLS) And (mBackupRows > 0 And mBackupRows <= MAX_ROWS)) Then
+                If ((col > 0 And col <= MAX_COLS) And (fileRows > 0 And fileRows <= MAX_ROWS)) Then
                     mCols = col
-                    mRows = mBackupRows
+                    mRows = fileRows
                     ' A version 2 file's own sweep direction and collection mode plan the grid.
                     If fileReadType = 2 Then
                         mSweepDir = mainBarOpts.SweepDir
@@ -770,7 +770,7 @@ Partial Public Class MainWin
                         ' Only version 2 files carry settings. Collection mode, mode, gain,
                         ' sweep direction and spacing from the file replace the current ones,
                         ' but they are not written to SavedSettings here.
-                        temp = msgReadingFileProps
+                        errorDetail = msgReadingFileProps
                         '9/8/03
                         ' This follows the same order as the options dialog: SetCollectionMode
                         ' first, then 5V and the pulse flag for collection mode 4.
@@ -832,7 +832,7 @@ Partial Public Class MainWin
                     End If
 
 
-                    temp = msgInvalidRowOfData
+                    errorDetail = msgInvalidRowOfData
                     Cursor.Current = Cursors.WaitCursor
                     ' Each data row is one line of comma-separated integers, e.g. "12,-3,7"
                     ' with mCols = 3. Values past mCols are ignored. An empty or non-numeric
@@ -840,9 +840,9 @@ Partial Public Class MainWin
                     For row = 0 To mRows - 1
                         inputStr = LineInput(fileNumber)
                         For col = 0 To mCols - 1
-                            colonPosition = inputStr.IndexOf(",")
-                            If colonPosition <> -1 Then
-                                dataStr = inputStr.Substring(0, colonPosition)
+                            separatorPosition = inputStr.IndexOf(",")
+                            If separatorPosition <> -1 Then
+                                dataStr = inputStr.Substring(0, separatorPosition)
                             Else
                                 dataStr = inputStr.Substring(0, inputStr.Length)
                             End If
@@ -850,10 +850,10 @@ Partial Public Class MainWin
                             dataArrayVal = CType(dataStr, Integer)
                             ' The last field has no comma, so all that is left goes, and a row
                             ' with too few fields fails on the next, empty one.
-                            inputStr = inputStr.Remove(0, If(colonPosition = -1, inputStr.Length, colonPosition + 1))
+                            inputStr = inputStr.Remove(0, If(separatorPosition = -1, inputStr.Length, separatorPosition + 1))
                             gData(col, row) = dataArrayVal
                             gUnscaledData(col, row) = dataArrayVal
-                            gDataAsColors(col, row) = ConverDataToColor(dataArrayVal)
+                            gDataAsColors(col, row) = ConvertDataToColor(dataArrayVal)
                         Next
                     Next
                     'Determine the Min and Max values in the file.
@@ -877,7 +877,7 @@ Partial Public Class MainWin
                         Call FindInitialScaleValues()
                     End If
 
-                    temp = msgErrorPlotting
+                    errorDetail = msgErrorPlotting
                     ' The grid is hidden while it is painted. The Finally block shows it again
                     ' on every path, including errors.
                     Grid.Visible = False
@@ -889,7 +889,7 @@ Partial Public Class MainWin
                     gFileName = System.IO.Path.GetFileName(OpenGraph.FileName)
                     Me.Text = gFileName & " - " & gNameAndVersion
                 Else
-                    temp = msgNumberOfRowsOrColsInvalid
+                    errorDetail = msgNumberOfRowsOrColsInvalid
                     errorFound = True
                 End If
             End If
@@ -906,7 +906,7 @@ Partial Public Class MainWin
         ' no partly loaded file is shown under the new name.
         If errorFound Then
             Call mnuClearGrid_Click(sender, e)
-            msg = msg & vbCrLf & temp
+            msg = msg & vbCrLf & errorDetail
             MsgBox(msg, MsgBoxStyle.Information, mAppTitle)
             gFileName = mDefaultFileName
             Me.Text = gFileName & " - " & gNameAndVersion

@@ -33,7 +33,7 @@ Partial Public Class MainWin
         ' Starts False and is never cleared in this handler. Any defined reading sets it during a
         ' scan, because every value is either above -1024 or below 1024. Once one defined cell has
         ' been scanned, the full repaint path runs for every later cell and for the final repaint.
-        Dim OnFlag As Boolean
+        Dim RescalePlot As Boolean
         Dim tmpDataArray(,) As Integer      ' Hold real data
         Dim tmpUnscaledArray(,) As Integer  ' Hold unscaled data
         Dim tmpMax, tmpMin As Integer
@@ -47,8 +47,8 @@ Partial Public Class MainWin
         Dim tmpReading As Integer
         Dim saveReadingTimer, saveCheckTimer As Boolean
         Dim tmpStr As String
-        Dim tmpReplayLastCellCaptured, tmpReplayDirLeft, tmpReplayDirUp As Boolean
-        Dim tmpReplayAutoOn As Boolean
+        Dim evenCols, isOddCol, isOddRow As Boolean
+        Dim evenRows As Boolean
 
         ' Setup replay window
         Dim objReplay As New Replay
@@ -209,7 +209,7 @@ Partial Public Class MainWin
                 Me.lblReading.Text = Str(mCurrentReading)
 
                 ' Get scaled value of the reading
-                indx = ConverDataToColor(mCurrentReading)
+                indx = ConvertDataToColor(mCurrentReading)
                 ' The label shows the raw result, so an undefined value appears as -1. Only the
                 ' colour lookup switches to index 37 of PlotClrArray.
                 Me.lblReadingScaled.Text = Str(indx)
@@ -231,11 +231,11 @@ Partial Public Class MainWin
                             ' Dont scale undefined data
                             If tmpReading > tmpMax Then
                                 tmpMax = tmpReading
-                                OnFlag = True
+                                RescalePlot = True
                             End If
                             If tmpReading < tmpMin Then
                                 tmpMin = tmpReading
-                                OnFlag = True
+                                RescalePlot = True
                             End If
                         End If ' END undefined data check
                     Next
@@ -246,7 +246,7 @@ Partial Public Class MainWin
                 mDataRange = mDataMaxValue - mDataMinValue
 
                 ' If max-min happen to be on current reading, then rescale everything
-                If OnFlag = True Then
+                If RescalePlot = True Then
                     ' Update the main grid
                     PaintGrid()
 
@@ -259,7 +259,7 @@ Partial Public Class MainWin
                     Me.lblMaxData.Text = mDataMaxValue.ToString
                 Else    ' Only update the current cell
                     ' Convert the data to a color
-                    gDataAsColors(mCurrentCol, mCurrentRow) = ConverDataToColor(mCurrentReading)
+                    gDataAsColors(mCurrentCol, mCurrentRow) = ConvertDataToColor(mCurrentReading)
                     PaintSquare(gDataAsColors(mCurrentCol, mCurrentRow))
                     ' If the contour plot is being viewed, then update that
                     If Me.Pesgo1.Visible = True Then
@@ -373,34 +373,34 @@ Partial Public Class MainWin
                 Else    ' We have to operate in Manual or Gateway mode 
                     ' TRUE if we are on an ODD column
                     If Me.mCurrentCol Mod 2 = 0 Then
-                        tmpReplayDirLeft = False
+                        isOddCol = False
                     Else
-                        tmpReplayDirLeft = True
+                        isOddCol = True
                     End If
 
                     ' TRUE if we are on an ODD row
                     If Me.mCurrentRow Mod 2 = 0 Then
-                        tmpReplayDirUp = False
+                        isOddRow = False
                     Else
-                        tmpReplayDirUp = True
+                        isOddRow = True
                     End If
 
                     ' TRUE if the grid has an EVEN number of rows
                     If mRows Mod 2 = 0 Then
                         ' Cases 2 and 7 use this parity so that row mRows - 1 always runs the same
                         ' way: toward lower columns in case 2, toward higher columns in case 7.
-                        tmpReplayAutoOn = True
+                        evenRows = True
                     Else
-                        tmpReplayAutoOn = False
+                        evenRows = False
                     End If
 
                     ' TRUE if the grid has an EVEN number of columns
                     If mCols Mod 2 = 0 Then
                         ' Cases 1 and 4 use this parity so that column mCols - 1 always runs the
                         ' same way: row index rising in case 1, falling in case 4.
-                        tmpReplayLastCellCaptured = True
+                        evenCols = True
                     Else
-                        tmpReplayLastCellCaptured = False
+                        evenCols = False
                     End If
 
                     ' In these modes mAutoCount is counted but never tested, and every case sets
@@ -416,7 +416,7 @@ Partial Public Class MainWin
                         ' Done once the row passes mRows - 1.
                         Case SWEEP_LFT_RT_TP_BTM
                             ' Watch sweep pattern
-                            If tmpReplayDirUp = True Then
+                            If isOddRow = True Then
                                 If Me.mCurrentCol > 0 Then
                                     Me.mCurrentCol = Me.mCurrentCol - 1
                                     ' Do a reading alert
@@ -450,8 +450,8 @@ Partial Public Class MainWin
                         ' Columns in falling order, with the row index rising in column mCols - 1
                         ' and alternating per column. Done once the column drops below 0.
                         Case SWEEP_TP_BTM_RT_LFT
-                            If tmpReplayLastCellCaptured = True Then
-                                If tmpReplayDirLeft = True Then
+                            If evenCols = True Then
+                                If isOddCol = True Then
                                     If Me.mCurrentRow < mRows - 1 Then
                                         Me.mCurrentRow = Me.mCurrentRow + 1
                                         ' Do a reading alert
@@ -473,7 +473,7 @@ Partial Public Class MainWin
                                     End If
                                 End If
                             Else
-                                If tmpReplayDirLeft = True Then
+                                If isOddCol = True Then
                                     If Me.mCurrentRow > 0 Then
                                         Me.mCurrentRow = Me.mCurrentRow - 1
                                         ' Do a reading alert
@@ -508,8 +508,8 @@ Partial Public Class MainWin
                         ' and the direction alternating per row. Done once the row drops below 0.
                         Case SWEEP_RT_LFT_BTM_TP
                             ' Watch sweep pattern
-                            If tmpReplayAutoOn = True Then
-                                If tmpReplayDirUp = True Then
+                            If evenRows = True Then
+                                If isOddRow = True Then
                                     If Me.mCurrentCol > 0 Then
                                         Me.mCurrentCol = Me.mCurrentCol - 1
                                         ' Do a reading alert
@@ -531,7 +531,7 @@ Partial Public Class MainWin
                                     End If
                                 End If
                             Else
-                                If tmpReplayDirUp = True Then
+                                If isOddRow = True Then
                                     If Me.mCurrentCol < mCols - 1 Then
                                         Me.mCurrentCol = Me.mCurrentCol + 1
                                         ' Do a reading alert
@@ -567,7 +567,7 @@ Partial Public Class MainWin
                         ' columns with it falling, so column 0 runs toward row 0. Done once the
                         ' column passes mCols - 1.
                         Case SWEEP_BTM_TP_LFT_RT
-                            If tmpReplayDirLeft = True Then
+                            If isOddCol = True Then
                                 If Me.mCurrentRow < mRows - 1 Then
                                     Me.mCurrentRow = Me.mCurrentRow + 1
                                     ' Do a reading alert
@@ -602,8 +602,8 @@ Partial Public Class MainWin
                         ' Done once the column drops below 0.
                         Case SWEEP_BTM_TP_RT_LFT
                             ' Watch sweep pattern
-                            If tmpReplayLastCellCaptured = True Then
-                                If tmpReplayDirLeft = True Then
+                            If evenCols = True Then
+                                If isOddCol = True Then
                                     If Me.mCurrentRow > 0 Then
                                         Me.mCurrentRow = Me.mCurrentRow - 1
                                         ' Do a reading alert
@@ -625,7 +625,7 @@ Partial Public Class MainWin
                                     End If
                                 End If
                             Else
-                                If tmpReplayDirLeft = True Then
+                                If isOddCol = True Then
                                     If Me.mCurrentRow < mRows - 1 Then
                                         Me.mCurrentRow = Me.mCurrentRow + 1
                                         ' Do a reading alert
@@ -660,7 +660,7 @@ Partial Public Class MainWin
                         ' lower, so row 0 runs toward column 0. Done once the row passes mRows -
                         ' 1.
                         Case SWEEP_RT_LFT_TP_BTM
-                            If tmpReplayDirUp = True Then
+                            If isOddRow = True Then
                                 If Me.mCurrentCol < mCols - 1 Then
                                     Me.mCurrentCol = Me.mCurrentCol + 1
                                     ' Do a reading alert
@@ -695,7 +695,7 @@ Partial Public Class MainWin
                         ' from it, so column 0 runs with the row index rising. Done once the
                         ' column passes mCols - 1.
                         Case SWEEP_TP_BTM_LFT_RT
-                            If tmpReplayDirLeft = True Then
+                            If isOddCol = True Then
                                 If Me.mCurrentRow > 0 Then
                                     Me.mCurrentRow = Me.mCurrentRow - 1
                                     ' Do a reading alert
@@ -729,9 +729,9 @@ Partial Public Class MainWin
                         ' Rows in falling order, with row mRows - 1 running toward higher columns.
                         ' Done once the row drops below 0.
                         Case SWEEP_LFT_RT_BTM_TP
-                            If tmpReplayAutoOn = True Then
+                            If evenRows = True Then
                                 ' Watch sweep pattern
-                                If tmpReplayDirUp = True Then
+                                If isOddRow = True Then
                                     If Me.mCurrentCol < mCols - 1 Then
                                         Me.mCurrentCol = Me.mCurrentCol + 1
                                         ' Do a reading alert
@@ -753,7 +753,7 @@ Partial Public Class MainWin
                                     End If
                                 End If
                             Else
-                                If tmpReplayDirUp = True Then
+                                If isOddRow = True Then
                                     If Me.mCurrentCol > 0 Then
                                         Me.mCurrentCol = Me.mCurrentCol - 1
                                         ' Do a reading alert
@@ -842,11 +842,11 @@ Partial Public Class MainWin
                     ' Dont scale undefined data
                     If tmpReading > tmpMax Then
                         tmpMax = tmpReading
-                        OnFlag = True
+                        RescalePlot = True
                     End If
                     If tmpReading < tmpMin Then
                         tmpMin = tmpReading
-                        OnFlag = True
+                        RescalePlot = True
                     End If
                 End If ' END undefined data check
             Next
@@ -857,7 +857,7 @@ Partial Public Class MainWin
         mDataRange = mDataMaxValue - mDataMinValue
 
         ' If max-min happen to be on current reading, then rescale everything
-        If OnFlag = True Then
+        If RescalePlot = True Then
             ' Update the main grid
             PaintGrid()
 
@@ -870,7 +870,7 @@ Partial Public Class MainWin
             Me.lblMaxData.Text = mDataMaxValue.ToString
         Else    ' Only update the current cell
             ' Convert the data to a color
-            gDataAsColors(mCurrentCol, mCurrentRow) = ConverDataToColor(mCurrentReading)
+            gDataAsColors(mCurrentCol, mCurrentRow) = ConvertDataToColor(mCurrentReading)
             ' mCurrentReading here is the last value read during replay.
             PaintSquare(gDataAsColors(mCurrentCol, mCurrentRow))
             ' If the contour plot is being viewed, then update that
@@ -925,25 +925,25 @@ Partial Public Class MainWin
     End Sub
 
     Private Sub mnuHelp2D_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp2D.Click
-        Dim mMsg As String
+        Dim msg As String
         Try
             ' Any exception from ShowHelp is reported with the file name, and the handler returns
             ' normally.
             Help.ShowHelp(Me, "Pegraphs.hlp")
-        Catch eRTHErr As Exception
-            mMsg = "Pegraphs.hlp" + ControlChars.CrLf + msgErrorReadingFile
-            MsgBox(mMsg, MsgBoxStyle.Exclamation, mAppTitle)
+        Catch ex As Exception
+            msg = "Pegraphs.hlp" + ControlChars.CrLf + msgErrorReadingFile
+            MsgBox(msg, MsgBoxStyle.Exclamation, mAppTitle)
         End Try
     End Sub
 
     Private Sub mnuHelp3D_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuHelp3D.Click
-        Dim mMsg As String
+        Dim msg As String
         Try
             ' Opens the same file as mnuHelp2D_Click.
             Help.ShowHelp(Me, "Pegraphs.hlp")
-        Catch eRTHErr As Exception
-            mMsg = "Pegraphs.hlp" + ControlChars.CrLf + msgErrorReadingFile
-            MsgBox(mMsg, MsgBoxStyle.Exclamation, mAppTitle)
+        Catch ex As Exception
+            msg = "Pegraphs.hlp" + ControlChars.CrLf + msgErrorReadingFile
+            MsgBox(msg, MsgBoxStyle.Exclamation, mAppTitle)
         End Try
     End Sub
 

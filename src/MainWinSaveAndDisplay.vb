@@ -412,9 +412,9 @@ Partial Public Class MainWin
         If gReplayCommand <> REPLAY_CLOSED Then Exit Sub
 
         Dim ReadingWasRunning As Boolean = False
-        Dim CheckForExaminerThreadWasRunning As Boolean = False
+        Dim CheckForExaminerWasRunning As Boolean = False
 
-        Dim depth, origionalDepth As Double
+        Dim minDepth, maxDepth As Double
 
         ' Reading and the instrument check are paused while the modal dialog is open, and only the
         ' timers that were running are restarted afterwards.
@@ -425,15 +425,15 @@ Partial Public Class MainWin
         End If
 
         If tmrCheckForExaminer.Enabled Then
-            CheckForExaminerThreadWasRunning = True
+            CheckForExaminerWasRunning = True
             tmrCheckForExaminer.Enabled = False
         End If
 
-        origionalDepth = mMaxDepthOfPenetration
-        depth = mMinDepthOfPenetration
+        maxDepth = mMaxDepthOfPenetration
+        minDepth = mMinDepthOfPenetration
 
-        cp.MinDepth = depth
-        cp.MaxDepth = origionalDepth
+        cp.MinDepth = minDepth
+        cp.MaxDepth = maxDepth
 
 
         ' -9999 marks a cell with no reading and is passed through as the target depth rather than
@@ -441,29 +441,29 @@ Partial Public Class MainWin
         If gData(mCurrentCol, mCurrentRow) = -9999 Then
             cp.TargetDepth = -9999
         Else
-            Dim tmpd As Double
-            tmpd = gData(mCurrentCol, mCurrentRow)
+            Dim targetDepth As Double
+            targetDepth = gData(mCurrentCol, mCurrentRow)
             ' Negative readings are treated by their size, so -300 and 300 give the same depth.
-            If tmpd < 0 Then tmpd = tmpd * (-1)
+            If targetDepth < 0 Then targetDepth = targetDepth * (-1)
             If mMode = HW_MODE1_MAGNET Then
                 ' Open 
-                tmpd = (origionalDepth - depth) * tmpd / 890
-                tmpd = tmpd + depth
-                tmpd = origionalDepth - tmpd + depth
+                targetDepth = (maxDepth - minDepth) * targetDepth / 890
+                targetDepth = targetDepth + minDepth
+                targetDepth = maxDepth - targetDepth + minDepth
 
                 ' The Open result is held at 0.3 or deeper, and the dialog range is fixed at 0.3
                 ' to 3 whatever the penetration settings are.
-                If tmpd < 0.3 Then tmpd = 0.3
+                If targetDepth < 0.3 Then targetDepth = 0.3
 
-                cp.TargetDepth = tmpd
+                cp.TargetDepth = targetDepth
                 cp.MinDepth = 0.3
                 cp.MaxDepth = 3
             Else
                 ' Pulse
-                tmpd = (origionalDepth - depth) * tmpd / 1024
-                tmpd = tmpd + depth
-                tmpd = origionalDepth - tmpd + depth
-                cp.TargetDepth = tmpd
+                targetDepth = (maxDepth - minDepth) * targetDepth / 1024
+                targetDepth = targetDepth + minDepth
+                targetDepth = maxDepth - targetDepth + minDepth
+                cp.TargetDepth = targetDepth
 
             End If
         End If
@@ -490,7 +490,7 @@ Partial Public Class MainWin
         If ReadingWasRunning Then
             tmrReading.Enabled = True
         End If
-        If CheckForExaminerThreadWasRunning Then
+        If CheckForExaminerWasRunning Then
             tmrCheckForExaminer.Enabled = True
         End If
 
@@ -531,7 +531,7 @@ Partial Public Class MainWin
         Dim MinRow, MaxRow, MinCol, MaxCol As Integer
         Dim contourForm As New Three3D()
         Dim ReadingWasRunning As Boolean = False
-        Dim CheckForExaminerThreadWasRunning As Boolean = False
+        Dim CheckForExaminerWasRunning As Boolean = False
 
         Dim LowestMaxRow, HighestMaxRow As Integer
         Dim LowestMaxCol, HighestMaxCol As Integer
@@ -544,7 +544,7 @@ Partial Public Class MainWin
         End If
 
         If tmrCheckForExaminer.Enabled Then
-            CheckForExaminerThreadWasRunning = True
+            CheckForExaminerWasRunning = True
             tmrCheckForExaminer.Enabled = False
         End If
 
@@ -649,7 +649,7 @@ Partial Public Class MainWin
         If ReadingWasRunning Then
             tmrReading.Enabled = True
         End If
-        If CheckForExaminerThreadWasRunning Then
+        If CheckForExaminerWasRunning Then
             tmrCheckForExaminer.Enabled = True
         End If
     End Sub

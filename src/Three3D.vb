@@ -136,11 +136,11 @@ Public Class Three3D
         ReDim iXVals(iMatrixSize)
         ReDim iYVals(iMatrixSize)
         ReDim iZVals(iMatrixSize)
-        Dim NoValue As Boolean
+        Dim InRange As Boolean
         Dim SweepCtr As Integer
         Dim PointCtr As Integer
         Dim DataRow As Integer
-        NoValue = False
+        InRange = False
         SweepCtr = 0
         PointCtr = 0
         ' These are sentinels. If every cell in range is null, max stays below min, and the Y
@@ -149,7 +149,7 @@ Public Class Three3D
         DataMinValue = 9999999
         For CollectionSweepLine = 0 To 127
             For CollectionPoint = 0 To 127
-                NoValue = False
+                InRange = False
                 ' PointCtr is never reset per sweep line, so it counts every in-range cell seen so
                 ' far, not just those on the current line.
                 iDataRow = SweepCtr * iSubsets + PointCtr
@@ -157,7 +157,7 @@ Public Class Three3D
                 ' mincol..maxcol; all other cells of the 128 x 128 grid are skipped.
                 If (CollectionSweepLine >= iMinRow And CollectionSweepLine <= iMaxRow) _
                 AndAlso (CollectionPoint >= iMinCol And CollectionPoint <= iMaxCol) Then
-                    NoValue = True
+                    InRange = True
                     iDataRow = SweepCtr * iSubsets + PointCtr
                     ' X and Z are stored 1-based, so grid cell 0 plots at 1. The axis limits later
                     ' add 1 to match.
@@ -178,17 +178,17 @@ Public Class Three3D
                         End If
                     End If
                 End If
-                If NoValue Then
+                If InRange Then
                     PointCtr = PointCtr + 1
                 Else
                     iYVals(iDataRow) = Pe3do1.PeData.NullDataValue
                 End If
             Next
-            ' NoValue holds the state of point 127 only, so SweepCtr advances only for lines whose
+            ' InRange holds the state of point 127 only, so SweepCtr advances only for lines whose
             ' last point is in range.
-            If NoValue Then SweepCtr = SweepCtr + 1
+            If InRange Then SweepCtr = SweepCtr + 1
         Next
-        NoValue = False
+        InRange = False
         SweepCtr = 0
         PointCtr = 0
         If AutoScaleColors = False Then
@@ -197,11 +197,11 @@ Public Class Three3D
             DataRange = DataMaxValue - DataMinValue
             For CollectionSweepLine = 0 To 127
                 For CollectionPoint = 0 To 127
-                    NoValue = False
+                    InRange = False
                     iDataRow = SweepCtr * iSubsets + PointCtr
                     If (CollectionSweepLine >= iMinRow And CollectionSweepLine <= iMaxRow) _
                     AndAlso (CollectionPoint >= iMinCol And CollectionPoint <= iMaxCol) Then
-                        NoValue = True
+                        InRange = True
                         iDataRow = SweepCtr * iSubsets + PointCtr
                         DataValue = gDataAsColors(CollectionPoint, CollectionSweepLine)
                         ' Flips a colour index in 0..36, e.g. 10 becomes 26.
@@ -217,11 +217,11 @@ Public Class Three3D
                             iYVals(iDataRow) = DataValue
                         End If
                     End If
-                    If NoValue Then
+                    If InRange Then
                         PointCtr = PointCtr + 1
                     End If
                 Next CollectionPoint
-                If NoValue Then SweepCtr = SweepCtr + 1
+                If InRange Then SweepCtr = SweepCtr + 1
             Next CollectionSweepLine
         End If
         ' Nulls become 0. A real zero is moved to 0.00001 so it stays distinct from them. The
