@@ -26,7 +26,6 @@ Partial Public Class MainWin
         Dim n As Double
         Dim ColorIncr As Double
         Dim tm As Short
-        Dim contour As Double
         ' These start values hold only while no cell is read. If every cell is -9999, they survive
         ' and tnewdataRange comes out negative.
         Dim pMaxdatavalue As Double = -9999999.9
@@ -108,8 +107,7 @@ Partial Public Class MainWin
             ' 69 * 3 + 48 = 255, so the ramp runs 48 to 255 and never leaves the valid colour
             ' range.
             For tm = 0 To 69
-                contour = tm * 3 + 48
-                m = CInt(contour)
+                m = tm * 3 + 48
                 Pesgo1.PeColor.SubsetColors(tm) = Color.FromArgb(m, m, m)
             Next tm
             ' In grey and orange the ramp is reversed when the inverter is clear. In the
@@ -167,8 +165,7 @@ Partial Public Class MainWin
             End If
         ElseIf (PlotClrMode = 2) Then
             For tm = 0 To 69
-                contour = tm * 3 + 48
-                m = CInt(contour)
+                m = tm * 3 + 48
                 Pesgo1.PeColor.SubsetColors(tm) = Color.FromArgb(192, m, 0)
             Next tm
             If Not (chkInverter.Checked) Then
@@ -262,7 +259,6 @@ Partial Public Class MainWin
     Private Sub UpdateContourPlot()
         If Pesgo1 Is Nothing Then Exit Sub
         Dim tm As Short
-        Dim contour As Double
         Dim i As Integer
         Dim j As Integer
         Dim m As Integer
@@ -329,8 +325,7 @@ Partial Public Class MainWin
         Dim pNewColorPal(100) As System.Drawing.Color
         If (PlotClrMode = 0) Then
             For tm = 0 To 69
-                contour = tm * 3 + 48
-                m = CInt(contour)
+                m = tm * 3 + 48
                 Pesgo1.PeColor.SubsetColors(tm) = Color.FromArgb(m, m, m)
             Next tm
             If Not (chkInverter.Checked) Then
@@ -383,8 +378,7 @@ Partial Public Class MainWin
             End If
         ElseIf (PlotClrMode = 2) Then
             For tm = 0 To 69
-                contour = tm * 3 + 48
-                m = CInt(contour)
+                m = tm * 3 + 48
                 Pesgo1.PeColor.SubsetColors(tm) = Color.FromArgb(192, m, 0)
             Next tm
             If Not (chkInverter.Checked) Then
@@ -453,19 +447,19 @@ Partial Public Class MainWin
         ' The correction is published even when the range check below exits early.
         mCorrection = mDataMinValue
         txtCorrection.Text = mCorrection.ToString
-        Dim DataRange As Integer = mDataRange : If DataRange <= 0 Then Exit Sub
+        If mDataRange <= 0 Then Exit Sub
         ' For any positive range exactly one branch runs. A range of 36 or less multiplies, and
         ' anything larger divides.
-        If (MAX_COLOR_IDX / DataRange >= 1) Then
+        If (MAX_COLOR_IDX / mDataRange >= 1) Then
             ' Assigning to an Integer rounds, so the product is checked. A range of 10 gives 3.6,
             ' rounded to 4, and 40 > 36 drops it to 3.
-            ScaleVal = MAX_COLOR_IDX / DataRange
-            If ScaleVal * DataRange > MAX_COLOR_IDX Then ScaleVal -= 1
+            ScaleVal = MAX_COLOR_IDX / mDataRange
+            If ScaleVal * mDataRange > MAX_COLOR_IDX Then ScaleVal -= 1
             mMultiplyDivide = True
             mMultiplyDivideVal = ScaleVal
-        ElseIf (DataRange / MAX_COLOR_IDX > 1) Then
+        ElseIf (mDataRange / MAX_COLOR_IDX > 1) Then
             ' e.g. a range of 100 gives 2.78, rounded to 3, about 33 bands.
-            ScaleVal = DataRange / MAX_COLOR_IDX
+            ScaleVal = mDataRange / MAX_COLOR_IDX
             mMultiplyDivide = False
             mMultiplyDivideVal = ScaleVal
         End If

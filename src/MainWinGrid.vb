@@ -577,7 +577,7 @@ Partial Public Class MainWin
 	End Sub
 
 	Private Sub SetupGrid()
-		Dim i As Integer, j As Integer, w As Integer
+		Dim i As Integer, j As Integer
 
 		' With the bounds inverted, mDataRange is -2048, so autoscaling gives index 0 until a
 		' reading arrives.
@@ -615,8 +615,6 @@ Partial Public Class MainWin
 		Grid.Location = New System.Drawing.Point(m2D_X0, m2D_Y0)
 		Grid.Width = m2D_W
 		Grid.Height = m2D_H
-
-		w = CType(Grid.Width / mCols, Integer)
 
 		For i = 1 To mRows
 			' MSFlexGrid sizes are in twips, at 15 twips per pixel at 96 DPI. Example: a 40-pixel
@@ -736,7 +734,6 @@ Partial Public Class MainWin
         Grid.CellAlignment = MSFlexGridLib.AlignmentSettings.flexAlignCenterCenter
         If V = -9999 Then
             ' Place a target if we moved the examiner prior to collecting a reading
-            Grid.Text = ""
             ' An empty cell shows its AbsLoc on black, in that cell's colour from mSweepArrayClr.
             Grid.Text = mSweepArray(Grid.Col, Grid.Row).AbsLoc.ToString
 

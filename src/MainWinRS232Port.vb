@@ -553,7 +553,7 @@ Partial Public Class MainWin
                     separatorPosition = inputStr.IndexOf("x")
                     col = CInt(inputStr.Substring(0, separatorPosition))
                     inputStr = inputStr.Remove(0, separatorPosition + 1)
-                    fileRows = CInt(inputStr.Substring(0, inputStr.Length))
+                    fileRows = CInt(inputStr)
                 Else
                     '"Original Data File for Examiner V2", the only version 2 file...
                     fileReadType = 2
@@ -844,9 +844,8 @@ Partial Public Class MainWin
                             If separatorPosition <> -1 Then
                                 dataStr = inputStr.Substring(0, separatorPosition)
                             Else
-                                dataStr = inputStr.Substring(0, inputStr.Length)
+                                dataStr = inputStr
                             End If
-                            dataArrayVal = 0
                             dataArrayVal = CType(dataStr, Integer)
                             ' The last field has no comma, so all that is left goes, and a row
                             ' with too few fields fails on the next, empty one.

@@ -166,14 +166,6 @@ Partial Public Class MainWin
     Private Function SelectSaveFileName(ByRef FileName As String) As Boolean
         'returns true if the user selects a file to save (else false)
 
-        Dim ReadingWasRunning As Boolean
-
-        If tmrReading.Enabled Then
-            ReadingWasRunning = True
-        Else
-            ReadingWasRunning = False
-        End If
-
         'show file save dialog
         If SaveGraph.InitialDirectory = "" Then
             SaveGraph.InitialDirectory = Application.StartupPath

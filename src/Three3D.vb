@@ -68,36 +68,18 @@ Public Class Three3D
     End Sub
 
     Public Sub RefreshPlot()
-        Dim Level As Double
         Dim LevelInt As Integer
         Dim ManInterval As Double
-        Dim i As Integer
-        Dim col As Integer
-        Dim Row As Integer
-        Dim IntensityValue As Double
-        Dim NoData As Boolean
         Dim ix As Short
-        Dim iz As Integer
-        Dim nDataNonNull As Integer
-        Dim nDataTotal As Integer
-        Dim nSubsets As Integer
-        Dim nPoints As Integer
-        Dim nMatrixSize As Integer
         Dim iXVals() As Single
         Dim iYVals() As Single
         Dim iZVals() As Single
         ' Only indices 0..69 are used.
         Dim ReverseScaleColors(100) As Color
-        Dim iSweepCtr As Integer
-        Dim iPointCtr As Integer
-        Dim iSC As Short
         Dim DataValue As Double
         Dim DataMaxValue As Double
         Dim DataMinValue As Double
         Dim iDataRow As Integer
-        ReDim iXVals(100)
-        ReDim iYVals(100)
-        ReDim iZVals(100)
         If Pe3do1 Is Nothing Then
             Exit Sub
         End If
@@ -107,25 +89,17 @@ Public Class Three3D
         Pe3do1.PeData.NullDataValueX = -9999
         Pe3do1.PeData.NullDataValue = -9999
         Pe3do1.PeData.NullDataValueZ = -9999
-        Dim iTopRow As Integer
-        Dim iBottomRow As Integer
-        Dim iLeftCol As Integer
-        Dim iRightCol As Integer
-        iTopRow = minrow
-        iBottomRow = maxrow
-        iLeftCol = mincol
-        iRightCol = maxcol
         Dim iMinRow As Integer
         Dim iMaxRow As Integer
         Dim iMinCol As Integer
         Dim iMaxCol As Integer
         Dim iSubsets As Integer
         Dim iPoints As Integer
-        iMinRow = iTopRow
-        iMaxRow = iBottomRow
+        iMinRow = minrow
+        iMaxRow = maxrow
         iSubsets = iMaxRow - iMinRow + 1
-        iMinCol = iLeftCol
-        iMaxCol = iRightCol
+        iMinCol = mincol
+        iMaxCol = maxcol
         iPoints = iMaxCol - iMinCol + 1
         Dim iMatrixSize As Integer
         iMatrixSize = iSubsets * iPoints
@@ -139,7 +113,6 @@ Public Class Three3D
         Dim InRange As Boolean
         Dim SweepCtr As Integer
         Dim PointCtr As Integer
-        Dim DataRow As Integer
         InRange = False
         SweepCtr = 0
         PointCtr = 0
@@ -158,7 +131,6 @@ Public Class Three3D
                 If (CollectionSweepLine >= iMinRow And CollectionSweepLine <= iMaxRow) _
                 AndAlso (CollectionPoint >= iMinCol And CollectionPoint <= iMaxCol) Then
                     InRange = True
-                    iDataRow = SweepCtr * iSubsets + PointCtr
                     ' X and Z are stored 1-based, so grid cell 0 plots at 1. The axis limits later
                     ' add 1 to match.
                     iXVals(iDataRow) = CollectionPoint + 1
@@ -192,7 +164,6 @@ Public Class Three3D
         SweepCtr = 0
         PointCtr = 0
         If AutoScaleColors = False Then
-            Dim SlopeM As Double
             Dim DataRange As Double
             DataRange = DataMaxValue - DataMinValue
             For CollectionSweepLine = 0 To 127
@@ -202,7 +173,6 @@ Public Class Three3D
                     If (CollectionSweepLine >= iMinRow And CollectionSweepLine <= iMaxRow) _
                     AndAlso (CollectionPoint >= iMinCol And CollectionPoint <= iMaxCol) Then
                         InRange = True
-                        iDataRow = SweepCtr * iSubsets + PointCtr
                         DataValue = gDataAsColors(CollectionPoint, CollectionSweepLine)
                         ' Flips a colour index in 0..36, e.g. 10 becomes 26.
                         If InvertColors = True Then DataValue = MAX_COLOR_IDX - DataValue
@@ -254,8 +224,7 @@ Public Class Three3D
         If ColorScale = 0 Then
             ' Grey runs from 48 at index 0 to 255 at index 69 (69 * 3 + 48).
             For ix = 0 To 69
-                Level = ix * 3 + 48
-                LevelInt = Level
+                LevelInt = ix * 3 + 48
                 Pe3do1.PeColor.SubsetColors(ix) = FromArgb(LevelInt, LevelInt, LevelInt)
             Next
             ' Grey and amber are built light-high and reversed unless inverted. The rainbow is
@@ -312,8 +281,7 @@ Public Class Three3D
 
         ElseIf ColorScale = 2 Then
             For ix = 0 To 69
-                Level = ix * 3 + 48
-                LevelInt = Level
+                LevelInt = ix * 3 + 48
                 Pe3do1.PeColor.SubsetColors(ix) = FromArgb(192, LevelInt, 0)
             Next
             If InvertColors = False Then
@@ -383,7 +351,6 @@ Public Class Three3D
         Pe3do1.PeConfigure.CacheBmp = True
         Pe3do1.PeUserInterface.Allow.FocalRect = False
         Pe3do1.PePlot.Option.RotationDetail = Gigasoft.ProEssentials.Enums.RotationDetail.FullDetail
-        Pe3do1.PePlot.Option.ShadingStyle = Gigasoft.ProEssentials.Enums.ShadingStyle.White
         Pe3do1.PePlot.Option.ShadingStyle = Gigasoft.ProEssentials.Enums.ShadingStyle.White
 
         Pe3do1.PeColor.SubsetColors(32000) = FromArgb(198, 0, 0)
