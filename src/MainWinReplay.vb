@@ -6,27 +6,9 @@ Imports System.Drawing.Drawing2D
 Partial Public Class MainWin
     Inherits System.Windows.Forms.Form
 
-    ' ==============================================================
-    '
-    '      F R M E X A M I N E R   M O D U L E   L e v e l    
-    '
-    ' ==============================================================
-#Region " Module Level Variables "
-
-#End Region    ' MODULE LEVEL VARIABLES
-
-#Region " Controls "
-#End Region    ' CONTROLS
-
 #Region " REPLAY measurements Handler "
     Private Sub mnuReplay_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles mnuReplay.Click
-        '===========================================================
-        '
-        '          M N U R E P L A Y  _ C L I C K
-        '
-        '    Replay measurements file, the data is heard as sounds
-        '
-        '===========================================================
+        ' Replay measurements file, the data is heard as sounds
 
         ' Vars
         Dim indx As Integer

@@ -5,10 +5,6 @@ Imports System.Array
 Partial Public Class MainWin
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-
-#End Region
-
     ''' <summary>
     ''' Switches the form into auto-read mode. It acts only while the button shows one of the three
     ''' start captions, so calling it again while a run is active changes nothing.
