@@ -511,7 +511,7 @@ Partial Public Class MainWin
         '* Subroutine: Stop automatic reading and restore the trigger button.
         '***************************************************************************************************
 
-        If btnTrigger.Text = MsgBtnStop Then 'MSG_BTN_STOP
+        If btnTrigger.Text = MsgBtnStop Then
             ' Collection mode 4 restores its own start label and also drops the 5 V supply. Other
             ' modes only relabel.
             Select Case mCollectionMode

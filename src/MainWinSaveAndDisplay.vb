@@ -5,7 +5,7 @@ Partial Public Class MainWin
 	Inherits System.Windows.Forms.Form
 
     '**************************************************************************
-    '*** SaveGrid *************************************************************
+    '*** SaveToFile ***********************************************************
     '**************************************************************************
     Private Sub SaveToFile(ByRef FileName As String)
         Dim strData As String
