@@ -263,8 +263,8 @@ Partial Public Class MainWin
 
         'Fix up connected/disconnected text in status bar
         If StatusBar.Panels(0).Tag Is STATUS_NOHW Then
-            ' A tag of STATUS_NOHW shows the no-hardware text. Is compares object references, so this
-            ' matches only when Tag holds the same interned string instance, as the constant
+            ' A tag of STATUS_NOHW shows the no-hardware text. Is compares object references, so
+            ' this matches only when Tag holds the same interned string instance, as the constant
             ' does. An equal string built at run time would not match.
             StatusBar.Panels(0).Text = MsgNoExmHw
         ElseIf StatusBar.Panels(0).Tag Is STATUS_DISCONN Then

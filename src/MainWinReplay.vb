@@ -83,8 +83,8 @@ Partial Public Class MainWin
         mnuView.Enabled = False
         mnuHelp.Enabled = False
         btnTrigger.Enabled = False
-        ' With REPLAY_REWIND, the first pass skips the wait on REPLAY_STOP, takes the backup and clears the grid, then
-        ' switches to REPLAY_STOP and waits for REPLAY_PLAY or REPLAY_CLOSED.
+        ' With REPLAY_REWIND, the first pass skips the wait on REPLAY_STOP, takes the backup and
+        ' clears the grid, then switches to REPLAY_STOP and waits for REPLAY_PLAY or REPLAY_CLOSED.
         gReplayCommand = REPLAY_REWIND
 
         ' Load replay window
@@ -99,8 +99,8 @@ Partial Public Class MainWin
             objReplay.btnRewind.Enabled = False
             objReplay.btnStop.Enabled = False
 
-            ' Reached with REPLAY_STOP after a sweep ended while playing. It holds the loop until another
-            ' command arrives.
+            ' Reached with REPLAY_STOP after a sweep ended while playing. It holds the loop until
+            ' another command arrives.
             Do While gReplayCommand = REPLAY_STOP
                 System.Windows.Forms.Application.DoEvents()
             Loop
@@ -140,13 +140,13 @@ Partial Public Class MainWin
             Do Until mLastCellCaptured
 
                 Select Case gReplayCommand
-                    Case REPLAY_PLAY             ' PLAY button pressed
+                    Case REPLAY_PLAY    ' PLAY button pressed
                         objReplay.btnPlay.Enabled = False
                         objReplay.btnPause.Enabled = True
                         objReplay.btnRewind.Enabled = True
                         objReplay.btnStop.Enabled = True
 
-                    Case REPLAY_PAUSE             ' PAUSE button pressed
+                    Case REPLAY_PAUSE   ' PAUSE button pressed
                         objReplay.btnPlay.Enabled = True
                         objReplay.btnPause.Enabled = False
                         objReplay.btnRewind.Enabled = True
@@ -155,10 +155,10 @@ Partial Public Class MainWin
                         Do While gReplayCommand = REPLAY_PAUSE
                             System.Windows.Forms.Application.DoEvents()
                         Loop
-                        ' A rewind or stop abandons this sweep: the data is restored below and the outer
-                        ' loop starts a fresh pass. Any other value (play or close) goes to the Else
-                        ' branch and shows one more cell. A close then ends the sweep at Case Else on
-                        ' the next turn.
+                        ' A rewind or stop abandons this sweep: the data is restored below and the
+                        ' outer loop starts a fresh pass. Any other value (play or close) goes to the
+                        ' Else branch and shows one more cell. A close then ends the sweep at Case
+                        ' Else on the next turn.
                         If gReplayCommand = REPLAY_REWIND Or gReplayCommand = REPLAY_STOP Then
                             objReplay.btnRewind.Enabled = False
                             objReplay.btnStop.Enabled = False
@@ -796,8 +796,8 @@ Partial Public Class MainWin
 
             ' If we were playing, save that point
             If gReplayCommand = REPLAY_PLAY Then
-                ' A sweep that ended on its own while playing returns to REPLAY_STOP, so the next pass waits
-                ' at the top instead of replaying at once.
+                ' A sweep that ended on its own while playing returns to REPLAY_STOP, so the next
+                ' pass waits at the top instead of replaying at once.
                 gReplayCommand = REPLAY_STOP
             End If
         Loop

@@ -69,8 +69,8 @@ Public Class Replay
 
 
     ''' <summary>
-    ''' Setting REPLAY_CLOSED tells the replay side the toolbar is gone, overwriting whatever command was last
-    ''' set.
+    ''' Setting REPLAY_CLOSED tells the replay side the toolbar is gone, overwriting whatever command
+    ''' was last set.
     ''' </summary>
     Private Sub Replay_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
         gReplayCommand = REPLAY_CLOSED
